@@ -368,7 +368,7 @@ Module M0 ' Classe principale
     Friend Sub MesImages(ByVal MonControle As Object, ByVal MonImage As String)
         ' Charge l'image du skin dans le contrôle
         Try
-            MonControle.Image = Image.FromFile(PATH_DALRIRA & "\skin\" & MonImage)
+            MonControle.Image = Image.FromFile(IO.Path.Combine(PATH_DALRIRA, "skin", MonImage))
         Catch ex As Exception
         End Try
     End Sub
