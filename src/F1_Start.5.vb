@@ -462,7 +462,7 @@ Partial Public Class F1_Start
             firstTxt = "     - Espaces dans les nombres" + vbCrLf
         End If
         If LireParametreDansRegistre("PLAT.OPTION.ORTHOG") = "OUI" Then
-            orthgtxt = "     - Correction de l'orthographe (ACTIF : " & LireParametreDansRegistre("PC.ORTHOG.CB") & ")"
+            orthgtxt = "     - Correction de l'orthographe (ACTIF : " & LireParametreDansRegistre("PLAT.ORTHOG.CB") & ")"
         Else
             orthgtxt = "     - Correction de l'orthographe"
         End If
@@ -644,7 +644,7 @@ Partial Public Class F1_Start
 
     Private Sub SAUVER_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SAUVER.Click
         ' The file is written as plain text, so RichTextBox formatting is not saved.
-        RTB.SaveFile(PathS + "\" + NomFichier, RichTextBoxStreamType.PlainText)
+        IO.File.WriteAllBytes(PathS & "\" & NomFichier, System.Text.Encoding.Default.GetBytes(RTB.Text))
         Infos.Text = InfosInit
         ' The saved text becomes the new baseline for undo and revert.
         MaStringAnnulation = RTB.Text

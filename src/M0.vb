@@ -219,9 +219,9 @@ Module M0 ' Classe principale
 
         ' Path of the *.SRT use it into renaming and copy when SAVING process
 
-        aCheminALLTest = (PathS & "\" & NomFichier)
-        ' When the output folder is a drive root such as "C:\", the join gives "C:\\a.srt".
-        ' Collapsing it lets the comparison below match CheminALL.
+        aCheminALLTest = IO.Path.Combine(PathS, NomFichier)
+        ' Path.Combine gives the open dialog's own form of the path, on a drive root such as "C:\"
+        ' too, so the comparison below matches CheminALL for the same file.
         aCheminALLTest = Replace(aCheminALLTest, "\\", "\") ' Remplace le "\\" double shash par "\" simpleshash
 
         ' The comparison is an exact string comparison. When both paths are equal, the file is

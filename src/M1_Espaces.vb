@@ -214,9 +214,10 @@ Module M1_Espaces
         Nb04 = System.Text.RegularExpressions.Regex.Matches(Frm1.RTB.Text, "[^\n](\n| |,)(\d)(\d\d\d)").Count
         Nb03 = System.Text.RegularExpressions.Regex.Matches(Frm1.RTB.Text, "(([^:].[^\n](\n| |,))|(: ..))(\d\d\d)([\s.,])").Count
         Nb02 = System.Text.RegularExpressions.Regex.Matches(Frm1.RTB.Text, "\s\d\d[\s.,]").Count
-        ' The 3- and 2-digit counts are added only when PC.OPTION.NB23 reads OUI. The search loop
+        ' The 3- and 2-digit counts are added only when the run's NB23 setting (PC.OPTION.NB23, or
+        ' PLAT.OPTION.NB23 for the player) reads OUI. The search loop
         ' stops before the 3-digit pass when it reads NON.
-        If BdR.LireParametreDansRegistre("PC.OPTION.NB23") = "OUI" Then
+        If BdR.LireParametreDansRegistre(If(ACT_PLATINE, "PLAT", "PC") & ".OPTION.NB23") = "OUI" Then
             Frm1.BarNB.Maximum = NbCh1 + NbCh2 + Nb12 + Nb11 + Nb10 + Nb09 + Nb08 + Nb07 + Nb06 + Nb05 + Nb04 + Nb03 + Nb02
         Else
             Frm1.BarNB.Maximum = NbCh1 + NbCh2 + Nb12 + Nb11 + Nb10 + Nb09 + Nb08 + Nb07 + Nb06 + Nb05 + Nb04
@@ -559,7 +560,7 @@ Module M1_Espaces
                 Case 3
                     ' Returning here skips both the 3- and 2-digit passes, with the same control
                     ' reset as a cancel.
-                    If BdR.LireParametreDansRegistre("PC.OPTION.NB23") = "NON" Then
+                    If BdR.LireParametreDansRegistre(If(ACT_PLATINE, "PLAT", "PC") & ".OPTION.NB23") = "NON" Then
                         ACT_NB1 = False : ACT_NB2 = False : ACT_NB3 = False
                         Frm1.Lab_NB1.Text = ""
                         Frm1.Lab_NB2.Text = ""
