@@ -48,7 +48,7 @@ Module M6_Platines
 		TxtSortie = Text.RegularExpressions.Regex.Replace(TxtSortie, "[ÈÉÊË]", "E")
 		TxtSortie = Text.RegularExpressions.Regex.Replace(TxtSortie, "[ÌÍÎÏ]", "I")
 		TxtSortie = Text.RegularExpressions.Regex.Replace(TxtSortie, "[ÒÓÕÖÔ]", "O")
-		TxtSortie = Text.RegularExpressions.Regex.Replace(TxtSortie, "[ÚÙÛÜ(]", "U")
+		TxtSortie = Text.RegularExpressions.Regex.Replace(TxtSortie, "[ÚÙÛÜ]", "U")
 		TxtSortie = TxtSortie.Replace("Ý", "Y")
 		
 		M0.Frm1.RTB.Text = TxtSortie

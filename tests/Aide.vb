@@ -12,6 +12,8 @@ Friend Module Aide
     Friend Fichier As String
     Friend Reponse As DialogResult = DialogResult.OK
     Friend ReadOnly Messages As New List(Of String)
+    ' What the user does at each tick while the program waits, such as a choice in the panel.
+    Friend Geste As Action
     Private WithEvents Minuteur As New Timer With {.Interval = 20}
 
     ''' <summary>
@@ -31,12 +33,15 @@ Friend Module Aide
         Appeler(M0.Frm1, "RTBannuler_Click")
         M0.Frm1.Timer1.Interval = 10
         Messages.Clear()
+        Geste = Nothing
+        Fichier = Nothing
         Reponse = DialogResult.OK
         Minuteur.Stop()
         Minuteur.Start()
     End Sub
 
     Private Sub Minuteur_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Minuteur.Tick
+        If Geste IsNot Nothing Then Geste()
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
             If f.GetType().Name = "MessageBoxForm" Then
                 Messages.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
