@@ -12,7 +12,7 @@ Partial Public Class F1_Start
         Me.components = New System.ComponentModel.Container
         Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(F1_Start))
         Dim appSettingsReader1 As System.Configuration.AppSettingsReader = New System.Configuration.AppSettingsReader
-        Me.RTB = New System.Windows.Forms.RichTextBox
+        Me.RTB = New TexteRiche
         Me.PC = New System.Windows.Forms.PictureBox
         Me.PLATINE = New System.Windows.Forms.PictureBox
         Me.OPTIONS = New System.Windows.Forms.PictureBox

@@ -43,7 +43,7 @@ Partial Public Class F1_Start
     ''' WithEvents lets Handles clauses bind to these fields; assigning a new instance moves those
     ''' handlers to it and detaches them from the old one.
     ''' </summary>
-    Friend WithEvents RTB As System.Windows.Forms.RichTextBox
+    Friend WithEvents RTB As TexteRiche
     Friend WithEvents PC As System.Windows.Forms.PictureBox
     Friend WithEvents PLATINE As System.Windows.Forms.PictureBox
     Friend WithEvents OPTIONS As System.Windows.Forms.PictureBox

@@ -31,6 +31,7 @@ Friend Module Aide
         BdR.EcrireParametreDansRegistre("PLAT.MODELE", "KiSS DP-1000 firmware 2.76")
         BdR.EcrireParametreDansRegistre("TB.SORTIE", "")
         Appeler(M0.Frm1, "RTBannuler_Click")
+        Appeler(M0.Frm1, "F1_Start_Load")
         M0.Frm1.Timer1.Interval = 10
         Messages.Clear()
         Geste = Nothing
