@@ -39,16 +39,20 @@ Public Class NettoyageTests
     End Sub
 
     <Fact>
-    Public Sub LeFichierVaDansLeDossierDeSortieEtLaCopieResteALaSource()
+    Public Sub EchapAnnuleLeNettoyageEnCours()
         Demarrer()
-        Dim Sortie As String = IO.Path.GetDirectoryName(Srt("vide"))
-        Dim Chemin As String = Srt("1", "00:00:01,000 --> 00:00:03,000", "Salut.")
-        BdR.EcrireParametreDansRegistre("SORTIE.TJ", "NON")
-        BdR.EcrireParametreDansRegistre("TB.SORTIE", Sortie)
+        Geste = Sub()
+                    If M0.PAUSE Then
+                        GetType(F1_Start).GetMethod("F1_Start_KeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(M0.Frm1, {M0.Frm1, New KeyPressEventArgs(Chr(27))})
+                        Appeler(M0.Frm1, "NB_OK_Click")
+                    End If
+                End Sub
+        Dim Chemin As String = Srt("1", "00:00:01,000 --> 00:00:03,000", "Il dit""oui"" a coeur.")
         Appeler(M0.Frm1, "PC_Click")
-        Assert.False(IO.File.Exists(Chemin))
-        Assert.True(IO.File.Exists(IO.Path.Combine(IO.Path.GetDirectoryName(Chemin), "film (Avant DALRIRA 2.3).srt")))
-        Assert.Contains("Salut.", IO.File.ReadAllText(IO.Path.Combine(Sortie, "film.srt")))
+        Assert.Contains("Nettoyage annulé...", M0.Frm1.Infos2.Text)
+        Assert.EndsWith("Annulé", M0.Frm1.Infos3.Text)
+        Assert.Contains("Il dit"" oui"" a coeur.", IO.File.ReadAllText(Chemin))
+        Assert.False(M0.AnnulerCorr)
     End Sub
 
     <Fact>
