@@ -32,6 +32,12 @@ Public Class EditionTests
         Assert.Equal("fin. Alors! Oui? Non", IO.File.ReadAllText(Chemin))
         Assert.False(M0.Frm1.Infos.Text.StartsWith("** "))
         Assert.False(M0.Frm1.SAUVER.Enabled)
+        M0.Frm1.RTB.Select(M0.Frm1.RTB.TextLength, 0)
+        M0.Frm1.RTB.SelectedText = "!"
+        Assert.StartsWith("** ", M0.Frm1.Infos.Text)
+        Appeler(M0.Frm1, "RTBundo_Click")
+        Assert.Equal("fin. Alors! Oui? Non", M0.Frm1.RTB.Text)
+        Assert.False(M0.Frm1.Infos.Text.StartsWith("** "))
         M0.Frm1.RTB.Text = "Un été."
         Touche(Keys.Control Or Keys.S)
         Assert.Equal("Un été.", IO.File.ReadAllText(Chemin))
