@@ -57,11 +57,12 @@ Friend Module Aide
     End Sub
 
     ''' <summary>
-    ''' Calls a handler of the form, such as "PC_Click", as a click would.
+    ''' Calls a handler of the form, such as "PC_Click", as a click would, or as a key would
+    ''' with the key's event arguments.
     ''' </summary>
-    Friend Sub Appeler(ByVal Cible As Object, ByVal Gestionnaire As String)
+    Friend Sub Appeler(ByVal Cible As Object, ByVal Gestionnaire As String, Optional ByVal e As EventArgs = Nothing)
         Dim Methode As MethodInfo = Cible.GetType().GetMethod(Gestionnaire, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance)
-        Methode.Invoke(Cible, {Cible, EventArgs.Empty})
+        Methode.Invoke(Cible, {Cible, If(e, EventArgs.Empty)})
     End Sub
 
     ''' <summary>

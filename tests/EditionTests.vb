@@ -1,11 +1,6 @@
-Imports System.Reflection
 Imports System.Drawing
 
 Public Class EditionTests
-
-    Private Shared Sub Touche(ByVal Touches As Keys)
-        GetType(F1_Start).GetMethod("F1_Start_KeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(M0.Frm1, {M0.Frm1, New KeyEventArgs(Touches)})
-    End Sub
 
     <Fact>
     Public Sub OuvrirSansTraiterChargeLeFichierTelQuel()
@@ -26,7 +21,7 @@ Public Class EditionTests
         M0.Frm1.RTB.Text = "fin. alors! oui? non"
         Assert.StartsWith("** ", M0.Frm1.Infos.Text)
         Assert.True(M0.Frm1.SAUVER.Enabled)
-        Touche(Keys.Control Or Keys.M)
+        Appeler(M0.Frm1, "F1_Start_KeyDown", New KeyEventArgs(Keys.Control Or Keys.M))
         Assert.Equal("fin. Alors! Oui? Non", M0.Frm1.RTB.Text)
         Appeler(M0.Frm1, "SAUVER_Click")
         Assert.Equal("fin. Alors! Oui? Non", IO.File.ReadAllText(Chemin))
@@ -39,7 +34,7 @@ Public Class EditionTests
         Assert.Equal("fin. Alors! Oui? Non", M0.Frm1.RTB.Text)
         Assert.False(M0.Frm1.Infos.Text.StartsWith("** "))
         M0.Frm1.RTB.Text = "Un été."
-        Touche(Keys.Control Or Keys.S)
+        Appeler(M0.Frm1, "F1_Start_KeyDown", New KeyEventArgs(Keys.Control Or Keys.S))
         Assert.Equal("Un été.", IO.File.ReadAllText(Chemin))
         M0.Frm1.RTB.Text = "Autre chose"
         Appeler(M0.Frm1, "RTBannuler_Click")

@@ -43,7 +43,7 @@ Public Class NettoyageTests
         Demarrer()
         Geste = Sub()
                     If M0.PAUSE Then
-                        GetType(F1_Start).GetMethod("F1_Start_KeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(M0.Frm1, {M0.Frm1, New KeyPressEventArgs(Chr(27))})
+                        Appeler(M0.Frm1, "F1_Start_KeyPress", New KeyPressEventArgs(Chr(27)))
                         Appeler(M0.Frm1, "NB_OK_Click")
                     End If
                 End Sub
