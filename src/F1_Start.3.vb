@@ -33,7 +33,7 @@ Partial Public Class F1_Start
             Frm1.RTB.Text = texte
         End If
         If Me.SAUVER.Enabled = True AndAlso e.Modifiers = Keys.Control AndAlso e.KeyCode = Keys.S Then
-            IO.File.WriteAllBytes(PathS & "\" & NomFichier, System.Text.Encoding.Default.GetBytes(Me.RTB.Text))
+            Me.RTB.SaveFile(PathS & "\" & NomFichier, RichTextBoxStreamType.PlainText)
             Me.Infos.Text = InfosInit
             ' The saved text becomes the reference that undo compares against to detect a return
             ' to the saved state.

@@ -346,7 +346,7 @@ Partial Public Class F1_Start
 
             ' The file is written before the spell check because the Word step receives the file
             ' path, not the editor text, so it must see every correction made so far.
-            IO.File.WriteAllBytes(PathS & "\" & NomFichier, System.Text.Encoding.Default.GetBytes(RTB.Text))
+            RTB.SaveFile(PathS & "\" & NomFichier, RichTextBoxStreamType.PlainText)
 
             ' Spelling and chevron quotes come after the first save, so the chevron quote step
             ' works on the spell-checked text.
@@ -437,7 +437,7 @@ Partial Public Class F1_Start
                                 MesImages(RemplacerTt, "RemplacerTout4.gif")
                                 ' Saved again so the changes made during the spell check reach the
                                 ' file before the remaining steps run.
-                                IO.File.WriteAllBytes(PathS & "\" & NomFichier, System.Text.Encoding.Default.GetBytes(RTB.Text))
+                                RTB.SaveFile(PathS & "\" & NomFichier, RichTextBoxStreamType.PlainText)
                                 If MonDrapeau = True Then
                                     Infos3.Text = Variable3 & vbCr & vbLf & "OK"
                                 Else
@@ -557,7 +557,7 @@ Partial Public Class F1_Start
                                 MesImages(Rechercher, "Rechercher4.gif")
                                 MesImages(Remplacer, "Remplacer4.gif")
                                 MesImages(RemplacerTt, "RemplacerTout4.gif")
-                                IO.File.WriteAllBytes(PathS & "\" & NomFichier, System.Text.Encoding.Default.GetBytes(RTB.Text))
+                                RTB.SaveFile(PathS & "\" & NomFichier, RichTextBoxStreamType.PlainText)
 
                                 If MonDrapeau = True Then
                                     Infos3.Text = Variable3 & vbCr & vbLf & "OK"
@@ -655,7 +655,7 @@ Partial Public Class F1_Start
             End If
 
             ' Final save after all steps, including when the run was cancelled.
-            IO.File.WriteAllBytes(PathS & "\" & NomFichier, System.Text.Encoding.Default.GetBytes(RTB.Text))
+            RTB.SaveFile(PathS & "\" & NomFichier, RichTextBoxStreamType.PlainText)
             MesImages(PC, "PC1.gif")
             MesImages(PC_OPTIONS, "Preferences1.gif")
             MesImages(PLATINE, "Platine1.gif")

@@ -644,7 +644,7 @@ Partial Public Class F1_Start
 
     Private Sub SAUVER_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SAUVER.Click
         ' The file is written as plain text, so RichTextBox formatting is not saved.
-        IO.File.WriteAllBytes(PathS & "\" & NomFichier, System.Text.Encoding.Default.GetBytes(RTB.Text))
+        RTB.SaveFile(PathS + "\" + NomFichier, RichTextBoxStreamType.PlainText)
         Infos.Text = InfosInit
         ' The saved text becomes the new baseline for undo and revert.
         MaStringAnnulation = RTB.Text

@@ -138,7 +138,7 @@ Partial Public Class F1_Start
             If recup = MsgBoxResult.Yes Then
                 ' PlainText writes only the characters, so any formatting in the box is dropped.
                 ' The file at PathS and NomFichier is overwritten.
-                IO.File.WriteAllBytes(PathS & "\" & NomFichier, System.Text.Encoding.Default.GetBytes(RTB.Text))
+                RTB.SaveFile(PathS & "\" & NomFichier, RichTextBoxStreamType.PlainText)
             End If
         End If
         Application.Exit()
@@ -712,7 +712,7 @@ Partial Public Class F1_Start
 
             '---  Actions à mener en fonction du choix
             If recup = MsgBoxResult.Yes Then
-                IO.File.WriteAllBytes(PathS & "\" & NomFichier, System.Text.Encoding.Default.GetBytes(RTB.Text))
+                RTB.SaveFile(PathS & "\" & NomFichier, RichTextBoxStreamType.PlainText)
                 Infos.Text = PathS & "\" & NomFichier
                 ' Joining with "\" doubles the separator when PathS already ends with one: "C:\"
                 ' and "a.txt" give "C:\\a.txt", which becomes "C:\a.txt" here. This only changes

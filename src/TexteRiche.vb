@@ -1,10 +1,55 @@
 ''' <summary>
 ''' The editor box (RTB). Its Find selects what it finds and honours WholeWord, MatchCase and
 ''' Reverse, as the program expects of a RichTextBox; under Mono the framework's own Find selects
-''' nothing and never finds a whole word.
+''' nothing and never finds a whole word. Its Text, files, undo and redo also behave as on Windows,
+''' where the program's rules were written.
 ''' </summary>
 Public Class TexteRiche
     Inherits RichTextBox
+
+    ''' <summary>
+    ''' A Text set starts the undo history anew: Mono keeps it and a later Undo replays old steps
+    ''' onto the new text.
+    ''' </summary>
+    Public Overrides Property Text() As String
+        Get
+            Return MyBase.Text
+        End Get
+        Set(ByVal value As String)
+            MyBase.Text = value
+            ClearUndo()
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' Plain text is read with the system's encoding and "\n" line breaks, the last one kept: Mono
+    ''' keeps the CR of each CRLF and drops the file's last line break.
+    ''' </summary>
+    Public Shadows Sub LoadFile(ByVal path As String, ByVal fileType As RichTextBoxStreamType)
+        If fileType <> RichTextBoxStreamType.PlainText Then MyBase.LoadFile(path, fileType) : Return
+        Text = IO.File.ReadAllText(path, System.Text.Encoding.Default).Replace(vbCrLf, vbLf)
+    End Sub
+
+    ''' <summary>
+    ''' Plain text is written with the system's encoding: Mono writes ASCII, every accent a "?".
+    ''' </summary>
+    Public Shadows Sub SaveFile(ByVal path As String, ByVal fileType As RichTextBoxStreamType)
+        If fileType <> RichTextBoxStreamType.PlainText Then MyBase.SaveFile(path, fileType) : Return
+        IO.File.WriteAllBytes(path, System.Text.Encoding.Default.GetBytes(Text))
+    End Sub
+
+    ''' <summary>
+    ''' Undo and Redo repaint the box: under Mono they change Text and leave the old text on screen.
+    ''' </summary>
+    Public Shadows Sub Undo()
+        MyBase.Undo()
+        Invalidate()
+    End Sub
+
+    Public Shadows Sub Redo()
+        MyBase.Redo()
+        Invalidate()
+    End Sub
 
     Public Shadows Function Find(ByVal str As String, ByVal options As RichTextBoxFinds) As Integer
         Return Find(str, 0, -1, options)

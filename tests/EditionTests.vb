@@ -7,7 +7,7 @@ Public Class EditionTests
         Demarrer()
         Dim Chemin As String = Srt("1", "00:00:01,000 --> 00:00:03,000", "Bonjour ,toi.")
         Appeler(M0.Frm1, "Ouvrir_Click")
-        Assert.Equal("1" & vbLf & "00:00:01,000 --> 00:00:03,000" & vbLf & "Bonjour ,toi.", M0.Frm1.RTB.Text)
+        Assert.Equal("1" & vbLf & "00:00:01,000 --> 00:00:03,000" & vbLf & "Bonjour ,toi." & vbLf, M0.Frm1.RTB.Text)
         Assert.Single(IO.Directory.GetFiles(IO.Path.GetDirectoryName(Chemin)))
         Assert.False(M0.Frm1.RTB.ReadOnly)
         Assert.True(M0.Frm1.RTBundo.Enabled)
@@ -84,6 +84,8 @@ Public Class EditionTests
         M0.Frm1.Find.Text = "(\w+)ien"
         M0.Frm1.ReplaceTxt.Text = "$1at"
         Appeler(M0.Frm1, "RemplacerTt_Click")
+        Assert.Equal("un chat, deux chats, un chat.", M0.Frm1.RTB.Text)
+        Appeler(M0.Frm1, "RTBundo_Click")
         Assert.Equal("un chat, deux chats, un chat.", M0.Frm1.RTB.Text)
         Assert.Equal({"Nombre de remplacements effectués : 2", "Nombre de remplacements effectués : 3"}, Messages)
         Appeler(M0.Frm1, "Regexp_Click")

@@ -18,6 +18,21 @@ Public Class NettoyageTests
     End Sub
 
     <Fact>
+    Public Sub UnFichierAuxFinsDeLigneCRLFSortCommeSonJumeauLF()
+        Demarrer()
+        Dim Lignes As String() = {"1", "00:00:01,000 --> 00:00:03,000", "-Bonjour ,toi?", "-Oui!Fin .", "", "2", "00:00:04,000 --> 00:00:06,000", "Il a dit : non."}
+        Dim Chemin As String = Srt(Lignes)
+        Appeler(M0.Frm1, "PC_Click")
+        Dim ResultatLF As String = IO.File.ReadAllText(Chemin)
+        Assert.DoesNotContain(" " & vbLf, ResultatLF)
+        Assert.EndsWith("non." & vbLf, ResultatLF)
+        Chemin = Srt(Lignes)
+        IO.File.WriteAllText(Chemin, IO.File.ReadAllText(Chemin).Replace(vbLf, vbCrLf))
+        Appeler(M0.Frm1, "PC_Click")
+        Assert.Equal(ResultatLF, IO.File.ReadAllText(Chemin))
+    End Sub
+
+    <Fact>
     Public Sub LaPlatineKissPerdSesBalisesEtSesCaracteresIncompatibles()
         Demarrer()
         Dim Chemin As String = Srt("1", "00:00:01,000 --> 00:00:03,000", "<i>Un cœur</i> [noir] <b>à</b> 5 €.")

@@ -32,7 +32,7 @@ Public Class OrthographeTests
         M0.Frm1.RTB.Text = "Autre texte"
         M0.MonDrapeau = True
         M7_Orthogr.Word_Orthog(Fichier, True)
-        Assert.Equal("Texte sauvé.", M0.Frm1.RTB.Text)
+        Assert.Equal("Texte sauvé." & vbLf, M0.Frm1.RTB.Text)
         Assert.True(M0.MonDrapeau)
     End Sub
 
