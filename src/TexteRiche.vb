@@ -22,6 +22,20 @@ Public Class TexteRiche
     End Property
 
     ''' <summary>
+    ''' A SelectedText set leaves no undo step: Mono's undo of it removes one character too many and
+    ''' takes back every change since the last typing.
+    ''' </summary>
+    Public Overrides Property SelectedText() As String
+        Get
+            Return MyBase.SelectedText
+        End Get
+        Set(ByVal value As String)
+            MyBase.SelectedText = value
+            ClearUndo()
+        End Set
+    End Property
+
+    ''' <summary>
     ''' Plain text is read with the system's encoding and "\n" line breaks, the last one kept: Mono
     ''' keeps the CR of each CRLF and drops the file's last line break.
     ''' </summary>

@@ -1,4 +1,5 @@
 Imports System.Drawing
+Imports System.Reflection
 
 Public Class EditionTests
 
@@ -28,7 +29,9 @@ Public Class EditionTests
         Assert.False(M0.Frm1.Infos.Text.StartsWith("** "))
         Assert.False(M0.Frm1.SAUVER.Enabled)
         M0.Frm1.RTB.Select(M0.Frm1.RTB.TextLength, 0)
-        M0.Frm1.RTB.SelectedText = "!"
+        Dim Touche As Message = Message.Create(M0.Frm1.RTB.Handle, &H102, New IntPtr(AscW("!"c)), IntPtr.Zero)
+        GetType(RichTextBox).GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(M0.Frm1.RTB, {Touche})
+        Assert.Equal("fin. Alors! Oui? Non!", M0.Frm1.RTB.Text)
         Assert.StartsWith("** ", M0.Frm1.Infos.Text)
         Appeler(M0.Frm1, "RTBundo_Click")
         Assert.Equal("fin. Alors! Oui? Non", M0.Frm1.RTB.Text)
@@ -79,6 +82,8 @@ Public Class EditionTests
         Assert.Equal("un chien, deux chats, un Chat.", M0.Frm1.RTB.Text)
         Assert.Equal(15, M0.Frm1.RTB.SelectionStart)
         Appeler(M0.Frm1, "RemplacerTt_Click")
+        Assert.Equal("un chien, deux chiens, un chien.", M0.Frm1.RTB.Text)
+        Appeler(M0.Frm1, "RTBundo_Click")
         Assert.Equal("un chien, deux chiens, un chien.", M0.Frm1.RTB.Text)
         Appeler(M0.Frm1, "Regexp_Click")
         M0.Frm1.Find.Text = "(\w+)ien"
