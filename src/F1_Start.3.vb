@@ -109,11 +109,13 @@ Partial Public Class F1_Start
                     If i1 = -1 Then MsgBox("L'objet de la recherche n'a pu être trouvé.")
                 Else
                     TrouverOptions += RichTextBoxFinds.Reverse
-                    ' A caret at 0 is raised to 1 before the reverse range is computed.
+                    ' The reverse range runs from the start of the text to the start of the
+                    ' selection, so the match already selected is skipped. A caret at 0 is raised
+                    ' to 1.
                     If position = 0 Then
                         position = 1
                     End If
-                    i2 = Me.RTB.Find(Me.Find.Text, 1, position - longueur, TrouverOptions)
+                    i2 = Me.RTB.Find(Me.Find.Text, 0, position, TrouverOptions)
                     If i2 = -1 Then MsgBox("L'objet de la recherche n'a pu être trouvé.")
                     Me.RTB.Focus()
                 End If
@@ -251,7 +253,21 @@ Partial Public Class F1_Start
 
                 ' Length before the replacement, used to compute how much the text grew or shrank.
                 Dim TailleAvantModif As Long = Me.RTB.TextLength
-                Dim RegexRecherche As New Regex(Me.Find.Text, Opt)
+                Dim RegexRecherche As Regex
+                ' An invalid pattern is reported and leaves the buttons as Rechercher does.
+                Try
+                    RegexRecherche = New Regex(Me.Find.Text, Opt)
+                Catch ex As Exception
+                    MsgBox("La Regex n'est pas valide.")
+                    Me.Rechercher.Enabled = True
+                    Me.Remplacer.Enabled = True
+                    Me.RemplacerTt.Enabled = True
+                    MesImages(Me.Rechercher, "Rechercher1.gif")
+                    MesImages(Me.Remplacer, "Remplacer1.gif")
+                    MesImages(Me.RemplacerTt, "RemplacerTout1.gif")
+                    Me.boutons_find = False
+                    Exit Sub
+                End Try
                 Dim TrouverRegex As Match = RegexRecherche.Match(sourceStr)
 
                 If ACT_Haut = False Then
@@ -418,7 +434,20 @@ Partial Public Class F1_Start
                 Dim Opt As RegexOptions = RegexOptions.IgnoreCase
                 If ACT_Casse Then Opt -= RegexOptions.IgnoreCase
 
-                Dim RegexRecherche As New Regex(Me.Find.Text, Opt)
+                Dim RegexRecherche As Regex
+                Try
+                    RegexRecherche = New Regex(Me.Find.Text, Opt)
+                Catch ex As Exception
+                    MsgBox("La Regex n'est pas valide.")
+                    Me.Rechercher.Enabled = True
+                    Me.Remplacer.Enabled = True
+                    Me.RemplacerTt.Enabled = True
+                    MesImages(Me.Rechercher, "Rechercher1.gif")
+                    MesImages(Me.Remplacer, "Remplacer1.gif")
+                    MesImages(Me.RemplacerTt, "RemplacerTout1.gif")
+                    Me.boutons_find = False
+                    Exit Sub
+                End Try
                 Dim TrouverRegex As Match = RegexRecherche.Match(sourceStr)
                 ' Regex.Replace does not report how many replacements it made, so the matches are
                 ' counted first on the unchanged text.

@@ -666,8 +666,13 @@ Partial Public Class F1_Start
             RTB.ReadOnly = False
             ' Enables the second tab page, which stays unusable until a file is open.
             TabControl.TabPages(1).Enabled = True
-            ' Only the images are reset to unchecked here. ACT_Casse, ACT_Mot, ACT_Haut and
-            ' ACT_Regexp are not changed in this method.
+            ' The search options start unchecked, their flags with their images.
+            ACT_Casse = False
+            ACT_Mot = False
+            ACT_Haut = False
+            ACT_Regexp = False
+            Mot.Enabled = True
+            Label6.Enabled = True
             MesImages(Casse, "Coche1.gif")
             MesImages(Mot, "Coche1.gif")
             MesImages(Haut, "Coche1.gif")
@@ -688,10 +693,9 @@ Partial Public Class F1_Start
             MesImages(RTBredo, "Refaire1.gif")
             TabCar.Enabled = True
             MesImages(TabCar, "TableCaract1.gif")
-            ' The snapshot is refreshed only if the last prompt did not end with a declined save.
-            If TxtNonSauve = False Then
-                MaStringAnnulation = RTB.Text
-            End If
+            ' The snapshot is the text just opened, whatever the last prompt's answer was.
+            MaStringAnnulation = RTB.Text
+            TxtNonSauve = False
             ' Correction flags are reset so that the newly opened text starts with none set.
             Corr = False
             AnnulerCorr = False

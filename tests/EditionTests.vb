@@ -12,6 +12,17 @@ Public Class EditionTests
         Assert.Single(IO.Directory.GetFiles(IO.Path.GetDirectoryName(Chemin)))
         Assert.False(M0.Frm1.RTB.ReadOnly)
         Assert.True(M0.Frm1.RTBundo.Enabled)
+        ' Search options left on and a declined save: the next file starts with none set, as saved.
+        Appeler(M0.Frm1, "Casse_Click")
+        Appeler(M0.Frm1, "Regexp_Click")
+        M0.Frm1.RTB.Text = "Modifié"
+        Reponse = DialogResult.No
+        Srt("Deuxième.")
+        Appeler(M0.Frm1, "Ouvrir_Click")
+        Assert.False(M0.ACT_Casse Or M0.ACT_Regexp)
+        Assert.True(M0.Frm1.Mot.Enabled)
+        Appeler(M0.Frm1, "RTBannuler_Click")
+        Assert.Equal("Deuxième." & vbLf, M0.Frm1.RTB.Text)
     End Sub
 
     <Fact>
@@ -69,6 +80,14 @@ Public Class EditionTests
         M0.Frm1.Find.Text = ""
         Appeler(M0.Frm1, "Rechercher_Click")
         Assert.Equal({"La Regex n'est pas valide.", "Le champ « Rechercher » est vide."}, Messages)
+        ' Upward from a selected match: the one before it, even at the start of the text.
+        Appeler(M0.Frm1, "Regexp_Click")
+        Appeler(M0.Frm1, "Haut_Click")
+        M0.Frm1.Find.Text = "chat"
+        M0.Frm1.RTB.Text = "chat chat"
+        M0.Frm1.RTB.Select(5, 4)
+        Appeler(M0.Frm1, "Rechercher_Click")
+        Assert.Equal(0, M0.Frm1.RTB.SelectionStart)
     End Sub
 
     <Fact>
@@ -92,7 +111,10 @@ Public Class EditionTests
         Assert.Equal("un chat, deux chats, un chat.", M0.Frm1.RTB.Text)
         Appeler(M0.Frm1, "RTBundo_Click")
         Assert.Equal("un chat, deux chats, un chat.", M0.Frm1.RTB.Text)
-        Assert.Equal({"Nombre de remplacements effectués : 2", "Nombre de remplacements effectués : 3"}, Messages)
+        M0.Frm1.Find.Text = "(ch"
+        Appeler(M0.Frm1, "Remplacer_Click")
+        Appeler(M0.Frm1, "RemplacerTt_Click")
+        Assert.Equal({"Nombre de remplacements effectués : 2", "Nombre de remplacements effectués : 3", "La Regex n'est pas valide.", "La Regex n'est pas valide."}, Messages)
         Appeler(M0.Frm1, "Regexp_Click")
     End Sub
 
