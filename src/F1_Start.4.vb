@@ -17,7 +17,7 @@ Partial Public Class F1_Start
 
         OuvrirSauver()
 
-        ' Corr stays True for the whole run; it is cleared only at the end of the cleaning branch.
+        ' Corr stays True for the whole run; it is cleared at its end, or when the open is cancelled.
         Corr = True
 
         ' The DoEvents calls below let clicks through while the run is going, so these buttons are
@@ -36,7 +36,13 @@ Partial Public Class F1_Start
         RTB.ReadOnly = True
         TabControl.TabPages(1).Enabled = False
         ' In this method the images ending in 4 go with locked controls, 1 with unlocked ones and
-        ' 3 with the selected target.
+        ' 3 with the selected target. The search options come back unchecked, flags included.
+        ACT_Casse = False
+        ACT_Mot = False
+        ACT_Haut = False
+        ACT_Regexp = False
+        Mot.Enabled = True
+        Label6.Enabled = True
         MesImages(Casse, "Coche4.gif")
         MesImages(Mot, "Coche4.gif")
         MesImages(Haut, "Coche4.gif")
@@ -81,6 +87,7 @@ Partial Public Class F1_Start
                 ACT_PLATINE = False
             End If
 
+            Corr = False
             OPTIONS.Enabled = True
             QUITTER.Enabled = True
             PC.Enabled = True
@@ -108,6 +115,7 @@ Partial Public Class F1_Start
                 RTBredo.Enabled = True
                 MesImages(RTBredo, "Refaire1.gif")
                 TabCar.Enabled = True
+                MesImages(TabCar, "TableCaract1.gif")
             End If
         Else
             ' Emptied during the run and set to the cleaned text at the end.
@@ -419,6 +427,10 @@ Partial Public Class F1_Start
                                 Catch ex As Exception
                                     MsgBox("Echec lors du lancement de NetSpell, le dictionnaire est-il à sa place ?")
                                     Infos3.Text = Variable3 & vbCr & vbLf & "Echec"
+                                    ' No check runs, so nothing will end it: the wait below is
+                                    ' skipped and the step is not reported as OK.
+                                    EndSpellChecker = True
+                                    MonDrapeau = False
                                 End Try
                                 ' Waits without freezing the window: DoEvents keeps handling
                                 ' clicks on the spelling panel, and the loop leaves only once
@@ -544,6 +556,8 @@ Partial Public Class F1_Start
                                 Catch ex As Exception
                                     MsgBox("Echec lors du lancement de NetSpell, le dictionnaire est-il à sa place ?")
                                     Infos3.Text = Variable3 & vbCr & vbLf & "Echec"
+                                    EndSpellChecker = True
+                                    MonDrapeau = False
                                 End Try
                                 Do Until EndSpellChecker = True
                                     Application.DoEvents()

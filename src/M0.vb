@@ -192,8 +192,8 @@ Module M0 ' Classe principale
         Err.Clear()
 
 
-        ' Makes a backup file
-        FileCopy(CheminALL, (Chemin & "\" & NomFichierCopie))
+        ' Makes a backup file, unless this version already made one: that one holds the original.
+        If Not File.Exists(Chemin & "\" & NomFichierCopie) Then FileCopy(CheminALL, (Chemin & "\" & NomFichierCopie))
 
         ' Error 55 is the runtime's "file already open". Any error stops the routine before the
         ' output copy and the Kill, so the source is left untouched.
@@ -221,8 +221,9 @@ Module M0 ' Classe principale
 
         aCheminALLTest = IO.Path.Combine(PathS, NomFichier)
         ' Path.Combine gives the open dialog's own form of the path, on a drive root such as "C:\"
-        ' too, so the comparison below matches CheminALL for the same file.
-        aCheminALLTest = Replace(aCheminALLTest, "\\", "\") ' Remplace le "\\" double shash par "\" simpleshash
+        ' too, so the comparison below matches CheminALL for the same file. The first character is
+        ' kept out of the collapse, so a network path keeps its leading "\\".
+        aCheminALLTest = Left(aCheminALLTest, 1) & Replace(Mid(aCheminALLTest, 2), "\\", "\") ' Remplace le "\\" double shash par "\" simpleshash
 
         ' The comparison is an exact string comparison. When both paths are equal, the file is
         ' processed in place and nothing is moved.

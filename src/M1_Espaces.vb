@@ -187,7 +187,7 @@ Module M1_Espaces
         TXT = System.Text.RegularExpressions.Regex.Replace(TXT, "(\d) -(\d)", "$1-$2")
         TXT = System.Text.RegularExpressions.Regex.Replace(TXT, "(\d)- (\d)", "$1-$2")
         ' Transforme les points entre chiffres en virgules
-        TXT = System.Text.RegularExpressions.Regex.Replace(TXT, "(\d)\.(\d)", "$1,$2")
+        TXT = System.Text.RegularExpressions.Regex.Replace(TXT, "(\d)\.(?=\d)", "$1,")
         ' From here on every pass reads and writes Frm1.RTB.Text directly.
         Frm1.RTB.Text = TXT
         MesImages(Frm1.NB_Annuler, "QuitterNb1.gif")
@@ -752,48 +752,50 @@ Module M1_Espaces
                     ' Test si le gros truc est en fait une date
                     GROS = False
                     ' Each check reads the word that ends at Mt.Index, the character just before
-                    ' the separator. In "année 1998" Mt.Index is the final e, so
-                    ' Substring(Mt.Index - 4, 5) is "année". Only the listed spellings match. A
-                    ' hit only changes which choice is preselected.
+                    ' the separator. In "année 1998" Mt.Index is the final e, so Right(Avant, 5)
+                    ' is "année". Only the listed spellings match. A hit only changes which choice
+                    ' is preselected. Avant has spaces before the text, so a word at its very
+                    ' start reads as one after a space.
                     If IDc = 4 And FormatDate = False Then
                         Dim SAV As String
-                        SAV = Frm1.RTB.Text.Substring(Mt.Index - 4, 5)
+                        Dim Avant As String = Space(8) & Frm1.RTB.Text.Substring(0, Mt.Index + 1)
+                        SAV = Microsoft.VisualBasic.Right(Avant, 5)
                         If SAV = "année" Or SAV = "ANNÉE" Or SAV = "ANNEE" Or SAV = "Année" Then GROS = True
-                        SAV = Frm1.RTB.Text.Substring(Mt.Index - 8, 9)
+                        SAV = Microsoft.VisualBasic.Right(Avant, 9)
                         If SAV = "printemps" Or SAV = "PRINTEMPS" Or SAV = "Printemps" Then GROS = True
-                        SAV = Frm1.RTB.Text.Substring(Mt.Index - 2, 3)
+                        SAV = Microsoft.VisualBasic.Right(Avant, 3)
                         If SAV = "été" Or SAV = "ÉTÉ" Or SAV = "ETE" Or SAV = "Eté" Or SAV = "Été" Then GROS = True
-                        SAV = Frm1.RTB.Text.Substring(Mt.Index - 6, 7)
+                        SAV = Microsoft.VisualBasic.Right(Avant, 7)
                         If SAV = "automne" Or SAV = "AUTOMNE" Or SAV = "Automne" Then GROS = True
-                        SAV = Frm1.RTB.Text.Substring(Mt.Index - 4, 5)
+                        SAV = Microsoft.VisualBasic.Right(Avant, 5)
                         If SAV = "hiver" Or SAV = "HIVER" Or SAV = "Hiver" Then GROS = True
-                        SAV = Frm1.RTB.Text.Substring(Mt.Index - 6, 7)
+                        SAV = Microsoft.VisualBasic.Right(Avant, 7)
                         If SAV = "janvier" Or SAV = "JANVIER" Or SAV = "Janvier" Then GROS = True
-                        SAV = Frm1.RTB.Text.Substring(Mt.Index - 6, 7)
+                        SAV = Microsoft.VisualBasic.Right(Avant, 7)
                         If SAV = "février" Or SAV = "FÉVRIER" Or SAV = "FEVRIER" Or SAV = "Février" Then GROS = True
-                        SAV = Frm1.RTB.Text.Substring(Mt.Index - 3, 4)
+                        SAV = Microsoft.VisualBasic.Right(Avant, 4)
                         If SAV = "mars" Or SAV = "MARS" Or SAV = "Mars" Then GROS = True
-                        SAV = Frm1.RTB.Text.Substring(Mt.Index - 4, 5)
+                        SAV = Microsoft.VisualBasic.Right(Avant, 5)
                         If SAV = "avril" Or SAV = "AVRIL" Or SAV = "Avril" Then GROS = True
-                        SAV = Frm1.RTB.Text.Substring(Mt.Index - 2, 3)
+                        SAV = Microsoft.VisualBasic.Right(Avant, 3)
                         If SAV = "mai" Or SAV = "MAI" Or SAV = "Mai" Then GROS = True
-                        SAV = Frm1.RTB.Text.Substring(Mt.Index - 3, 4)
+                        SAV = Microsoft.VisualBasic.Right(Avant, 4)
                         If SAV = "juin" Or SAV = "JUIN" Or SAV = "Juin" Then GROS = True
-                        SAV = Frm1.RTB.Text.Substring(Mt.Index - 6, 7)
+                        SAV = Microsoft.VisualBasic.Right(Avant, 7)
                         If SAV = "juillet" Or SAV = "JUILLET" Or SAV = "Juillet" Then GROS = True
-                        SAV = Frm1.RTB.Text.Substring(Mt.Index - 3, 4)
+                        SAV = Microsoft.VisualBasic.Right(Avant, 4)
                         If SAV = "août" Or SAV = "aout" Or SAV = "AOÛT" Or SAV = "AOUT" Or SAV = "Août" Or SAV = "Aout" Then GROS = True
-                        SAV = Frm1.RTB.Text.Substring(Mt.Index - 8, 9)
+                        SAV = Microsoft.VisualBasic.Right(Avant, 9)
                         If SAV = "septembre" Or SAV = "SEPTEMBRE" Or SAV = "Septembre" Then GROS = True
-                        SAV = Frm1.RTB.Text.Substring(Mt.Index - 6, 7)
+                        SAV = Microsoft.VisualBasic.Right(Avant, 7)
                         If SAV = "octobre" Or SAV = "OCTOBRE" Or SAV = "Octobre" Then GROS = True
-                        SAV = Frm1.RTB.Text.Substring(Mt.Index - 7, 8)
+                        SAV = Microsoft.VisualBasic.Right(Avant, 8)
                         If SAV = "novembre" Or SAV = "NOVEMBRE" Or SAV = "Novembre" Then GROS = True
-                        SAV = Frm1.RTB.Text.Substring(Mt.Index - 7, 8)
+                        SAV = Microsoft.VisualBasic.Right(Avant, 8)
                         If SAV = "décembre" Or SAV = "DÉCEMBRE" Or SAV = "DECEMBRE" Or SAV = "Décembre" Then GROS = True
                         ' " en" also matches after a newline or an apostrophe, so "en 1998" at a
                         ' line start counts too.
-                        SAV = Frm1.RTB.Text.Substring(Mt.Index - 2, 3) ' Faut pas compter sur un évènement en 19xx
+                        SAV = Microsoft.VisualBasic.Right(Avant, 3) ' Faut pas compter sur un évènement en 19xx
                         If SAV = " en" Or SAV = " EN" Or SAV = "'en" Or SAV = "'EN" Or SAV = vbLf & "en" Or SAV = vbLf & "EN" Or SAV = vbLf & "En" Or SAV = " En" Then GROS = True
                     End If
                     ' FIN TEST

@@ -10,11 +10,18 @@ Public Class NettoyageTests
     Public Sub LeNettoyagePCCorrigeEtSauveLeFichier()
         Demarrer()
         Dim Chemin As String = Srt("1", "00:00:01,000 --> 00:00:03,000", "Bonjour ,ca va ?<i>Etait</i> un coeur.")
+        Appeler(M0.Frm1, "Regexp_Click")
         Appeler(M0.Frm1, "PC_Click")
+        Assert.False(M0.ACT_Regexp)
+        Assert.True(M0.Frm1.Mot.Enabled)
         Dim Resultat As String = IO.File.ReadAllText(Chemin)
         Assert.Contains("Bonjour, ça va ? <i>Était</i> un cœur.", Resultat)
-        Assert.True(IO.File.Exists(IO.Path.Combine(IO.Path.GetDirectoryName(Chemin), "film (Avant DALRIRA 2.3).srt")))
+        Dim Copie As String = IO.Path.Combine(IO.Path.GetDirectoryName(Chemin), "film (Avant DALRIRA 2.3).srt")
+        Assert.Contains("Bonjour ,ca va ?", IO.File.ReadAllText(Copie))
         Assert.Contains("Nettoyage effectué !", M0.Frm1.Infos2.Text)
+        ' A second run on the cleaned file keeps the first backup, the original.
+        Appeler(M0.Frm1, "PC_Click")
+        Assert.Contains("Bonjour ,ca va ?", IO.File.ReadAllText(Copie))
     End Sub
 
     <Fact>
@@ -124,6 +131,7 @@ Public Class NettoyageTests
         M0.MonDrapeau = True
         Assert.Equal("Il a 12 345 euros, 10h30 et 3,5 kg ou 100 g.", Apres("Il a 12345 euros, 10 h 30 et 3.5 kg ou 100 g.", AddressOf M1_Espaces.EspacesNb))
         Assert.False(M0.MonDrapeau)
+        Assert.Equal("En 1998 il a 12 345 euros.", Apres("En 1998 il a 12345 euros.", AddressOf M1_Espaces.EspacesNb))
         BdR.EcrireParametreDansRegistre("PLAT.OPTION.NB23", "OUI")
         M0.ACT_PLATINE = True
         M0.MonDrapeau = True

@@ -24,6 +24,34 @@ Public Class OrthographeTests
     End Sub
 
     <Fact>
+    Public Sub SansDictionnaireNetSpellEchoueSansBloquerLeNettoyage()
+        M0.Frm1 = New F1_Start
+        Demarrer()
+        M0.Frm1.WordDictionary.DictionaryFile = "Absent.dic"
+        BdR.EcrireParametreDansRegistre("PC.OPTION.ORTHOG", "OUI")
+        BdR.EcrireParametreDansRegistre("PC.ORTHOG.CB", "NetSpell")
+        BdR.EcrireParametreDansRegistre("PLAT.OPTION.ORTHOG", "OUI")
+        BdR.EcrireParametreDansRegistre("PLAT.ORTHOG.CB", "NetSpell")
+        Geste = Sub()
+                    ' Without an end to the check the run would wait for ever, its panel's buttons off.
+                    If M0.Frm1.ORTHOG.Enabled AndAlso Messages.Count > 0 Then M0.Frm1.EndSpellChecker = True
+                End Sub
+        Try
+            For Each Bouton As String In {"PC_Click", "PLATINE_Click"}
+                Messages.Clear()
+                Srt("1", "00:00:01,000 --> 00:00:03,000", "Il est tard.")
+                Appeler(M0.Frm1, Bouton)
+                Assert.Equal({"Echec lors du lancement de NetSpell, le dictionnaire est-il à sa place ?"}, Messages)
+                Assert.Equal("Quitté", Split(M0.Frm1.Infos3.Text, vbCrLf)(Array.IndexOf(Split(M0.Frm1.Infos2.Text, vbCrLf), "Orthographe : NetSpell")))
+                Assert.Contains("Nettoyage effectué !", M0.Frm1.Infos2.Text)
+            Next
+        Finally
+            ' The next tests get a form with its dictionary.
+            M0.Frm1 = New F1_Start
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub WordRechargeLeFichierSauve()
         Demarrer()
         Srt("Texte sauvé.")
