@@ -28,7 +28,7 @@ Public Class F2_Options
         Label1.Enabled = True
         TB_ENTREE.Enabled = True
         TB_ENTREE.Text = "C:\"
-        ACT_FindDossierIn = True
+        ACT_FindDossierIn = False
         PARCOURIR_ENTREE.Enabled = True
         EcrireParametreDansRegistre("TB.ENTREE", TB_ENTREE.Text)
 
@@ -92,6 +92,7 @@ Public Class F2_Options
             TB_ENTREE.Text = FBD.SelectedPath
             EcrireParametreDansRegistre("TB.ENTREE", FBD.SelectedPath)
         End If
+        FBD.Dispose()
         ACT_FindDossierIn = False
         MesImages(PARCOURIR_ENTREE, "Dossier1.gif")
 
@@ -144,6 +145,7 @@ Public Class F2_Options
             TB_SORTIE.Text = FBD.SelectedPath
             EcrireParametreDansRegistre("TB.SORTIE", FBD.SelectedPath)
         End If
+        FBD.Dispose()
         ACT_FindDossierOut = False
         MesImages(PARCOURIR_SORTIE, "Dossier1.gif")
 

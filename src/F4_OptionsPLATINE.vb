@@ -157,8 +157,13 @@ Public Class F4_OptionsPLATINE
                 BdR.EcrireParametreDansRegistre("PLAT.OPTION.SPEC", "NON")
 
             ' Switching to "Autre" resets all four options to NON instead of restoring earlier
-            ' choices. Load only restores stored values when the model is already "Autre".
+            ' choices, flags included. Load only restores stored values when the model is already
+            ' "Autre".
             Case "Autre"
+                ACT_PLAT_BALISES = False
+                ACT_PLAT_Guill = False
+                ACT_PLAT_Maj = False
+                ACT_PLAT_Spec = False
                 OPTION_BALISES.Enabled = True
                 MesImages(OPTION_BALISES, "Balises1.gif")
 

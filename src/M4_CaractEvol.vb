@@ -35,30 +35,34 @@ Module M4_CaractEvol
 		aChaineAremp = ""
 		aChaineRemplact = ""
 		
-		Do While Not EOF(1)
-			aLigne = LineInput(1)
-			NumPos1 = aLigne.IndexOf(";")
-			Numpos2 = aLigne.IndexOf(";", NumPos1 + 1)
+		' The file is closed even when a line is not in the form above.
+		Try
+			Do While Not EOF(1)
+				aLigne = LineInput(1)
+				NumPos1 = aLigne.IndexOf(";")
+				Numpos2 = aLigne.IndexOf(";", NumPos1 + 1)
 			
-			aChaineAremp = aLigne.Substring(0, NumPos1)
+				aChaineAremp = aLigne.Substring(0, NumPos1)
 			
-			' The data file spells a line break as the literal text "vbLf & " or " & vbLf". For
-			' example "vbLf & - " becomes a line feed followed by "- ".
-			aChaineAremp = aChaineAremp.Replace("vbLf & ", vbLf)
-			aChaineAremp = aChaineAremp.Replace(" & vbLf", vbLf)
+				' The data file spells a line break as the literal text "vbLf & " or " & vbLf". For
+				' example "vbLf & - " becomes a line feed followed by "- ".
+				aChaineAremp = aChaineAremp.Replace("vbLf & ", vbLf)
+				aChaineAremp = aChaineAremp.Replace(" & vbLf", vbLf)
 			
-			aChaineRemplact = aLigne.Substring(NumPos1 + 1, Numpos2 - NumPos1 - 1)
+				aChaineRemplact = aLigne.Substring(NumPos1 + 1, Numpos2 - NumPos1 - 1)
 			
-			aChaineRemplact = aChaineRemplact.Replace("vbLf & ", vbLf)
-			aChaineRemplact = aChaineRemplact.Replace(" & vbLf", vbLf)
+				aChaineRemplact = aChaineRemplact.Replace("vbLf & ", vbLf)
+				aChaineRemplact = aChaineRemplact.Replace(" & vbLf", vbLf)
 			
-			' String.Replace is case-sensitive and replaces every occurrence. The search field
-			' must not be empty, or Replace throws.
-			TexteA = TexteA.Replace(aChaineAremp, aChaineRemplact)
+				' String.Replace is case-sensitive and replaces every occurrence. The search field
+				' must not be empty, or Replace throws.
+				TexteA = TexteA.Replace(aChaineAremp, aChaineRemplact)
 			
-		Loop
+			Loop
 		
-		FileClose(1)
+		Finally
+			FileClose(1)
+		End Try
 		
 		M0.Frm1.RTB.Text = TexteA
 		
@@ -94,19 +98,22 @@ Module M4_CaractEvol
 		aChaineAremp = ""
 		aChaineRemplact = ""
 		
-		Do While Not EOF(1)
-			aLigne = LineInput(1)
-			NumPos1 = aLigne.IndexOf(";")
-			Numpos2 = aLigne.IndexOf(";", NumPos1 + 1)
+		Try
+			Do While Not EOF(1)
+				aLigne = LineInput(1)
+				NumPos1 = aLigne.IndexOf(";")
+				Numpos2 = aLigne.IndexOf(";", NumPos1 + 1)
 			
-			aChaineAremp = aLigne.Substring(0, NumPos1)
-			aChaineRemplact = aLigne.Substring(NumPos1 + 1, Numpos2 - NumPos1 - 1)
+				aChaineAremp = aLigne.Substring(0, NumPos1)
+				aChaineRemplact = aLigne.Substring(NumPos1 + 1, Numpos2 - NumPos1 - 1)
 			
-			TexteA = System.Text.RegularExpressions.Regex.Replace(TexteA, aChaineAremp, aChaineRemplact)
+				TexteA = System.Text.RegularExpressions.Regex.Replace(TexteA, aChaineAremp, aChaineRemplact)
 			
-		Loop
+			Loop
 		
-		FileClose(1)
+		Finally
+			FileClose(1)
+		End Try
 		
 		M0.Frm1.RTB.Text = TexteA
 		

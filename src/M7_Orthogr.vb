@@ -43,7 +43,7 @@ Module M7_Orthogr
 					existe_doc = True
 				End If
 				
-				.Visible = True
+				.Visible = _Visible
 				
 				.Documents.Open(Nom_Document)
 				If (.WindowState = Word.WdWindowState.wdWindowStateMinimize) Then
