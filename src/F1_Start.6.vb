@@ -695,7 +695,6 @@ Partial Public Class F1_Start
             MesImages(TabCar, "TableCaract1.gif")
             ' The snapshot is the text just opened, whatever the last prompt's answer was.
             MaStringAnnulation = RTB.Text
-            TxtNonSauve = False
             ' Correction flags are reset so that the newly opened text starts with none set.
             Corr = False
             AnnulerCorr = False
