@@ -100,15 +100,15 @@ Friend Module M3_Guillemets
             MesImages(Frm1.NB1, "Coche1.gif") : MesImages(Frm1.NB2, "Coche1.gif") : MesImages(Frm1.NB3, "Coche1.gif")
 
             Dim MonTexteNB As String
-            Dim MonTracking As New Regex("([\w\d])""([\w\d])", RegexOptions.RightToLeft)
-            Dim ProchainePochette As Match
+            Dim RegexGuillemets As New Regex("([\w\d])""([\w\d])", RegexOptions.RightToLeft)
+            Dim ProchainGuillemet As Match
             Dim ChoixGuillets As String
 
             MonTexteNB = Frm1.RTB.Text
             NbCancel = False
-            ProchainePochette = MonTracking.Match(MonTexteNB)
+            ProchainGuillemet = RegexGuillemets.Match(MonTexteNB)
             Frm1.BarNB.Maximum = Regex.Matches(Frm1.RTB.Text, "([\w\d])""([\w\d])").Count
-            Do While ProchainePochette.Success
+            Do While ProchainGuillemet.Success
                 Frm1.Lab_NB1.Text = "" : Frm1.Lab_NB2.Text = "" : Frm1.Lab_NB3.Text = ""
                 Frm1.NB1.Enabled = False : Frm1.NB2.Enabled = False : Frm1.NB3.Enabled = False
                 Frm1.Lab_NB1.Enabled = False : Frm1.Lab_NB2.Enabled = False : Frm1.Lab_NB3.Enabled = False
@@ -137,11 +137,11 @@ Friend Module M3_Guillemets
                 SortTrop = False
 
                 If Not SortTrop Then
-                    Dim Avant As Group = ProchainePochette.Groups(1)
-                    Dim Apres As Group = ProchainePochette.Groups(2)
+                    Dim Avant As Group = ProchainGuillemet.Groups(1)
+                    Dim Apres As Group = ProchainGuillemet.Groups(2)
 
                     ChoixGuillets = Nothing
-                    Frm1.RTB.Find(ProchainePochette.ToString, ProchainePochette.Index, RichTextBoxFinds.None)
+                    Frm1.RTB.Find(ProchainGuillemet.ToString, ProchainGuillemet.Index, RichTextBoxFinds.None)
                     Frm1.Lab_NB1.Text = Trim(Avant.ToString) & """ " & Trim(Apres.ToString)
                     Frm1.Lab_NB2.Text = Trim(Avant.ToString) & " """ & Trim(Apres.ToString)
                     Frm1.Lab_NB3.Text = Trim(Avant.ToString) & "'" & Trim(Apres.ToString)
@@ -172,9 +172,9 @@ Friend Module M3_Guillemets
                     If ACT_NB1 Then ChoixGuillets = Frm1.Lab_NB1.Text
                     If ACT_NB2 Then ChoixGuillets = Frm1.Lab_NB2.Text
                     If ACT_NB3 Then ChoixGuillets = Frm1.Lab_NB3.Text
-                    Frm1.RTB.Text = Frm1.RTB.Text.Substring(0, ProchainePochette.Index) & Replace(Frm1.RTB.Text, ProchainePochette.ToString, ChoixGuillets, ProchainePochette.Index + 1, 1, CompareMethod.Binary)
+                    Frm1.RTB.Text = Frm1.RTB.Text.Substring(0, ProchainGuillemet.Index) & Replace(Frm1.RTB.Text, ProchainGuillemet.ToString, ChoixGuillets, ProchainGuillemet.Index + 1, 1, CompareMethod.Binary)
                 End If
-                ProchainePochette = ProchainePochette.NextMatch()
+                ProchainGuillemet = ProchainGuillemet.NextMatch()
             Loop
         End If
         Frm1.BarNB.Value = 0
@@ -218,15 +218,15 @@ Friend Module M3_Guillemets
             Frm1.NB2.Enabled = False : Frm1.Lab_NB2.Enabled = False : MesImages(Frm1.NB2, "Coche4.gif")
 
             Dim MonTexteNB As String
-            Dim MonTracking As New Regex("""", RegexOptions.RightToLeft)
-            Dim ProchainePochette As Match
+            Dim RegexGuillemets As New Regex("""", RegexOptions.RightToLeft)
+            Dim ProchainGuillemet As Match
             Dim ChoixGuillets As String
 
             MonTexteNB = Frm1.RTB.Text
             NbCancel = False
-            ProchainePochette = MonTracking.Match(MonTexteNB)
+            ProchainGuillemet = RegexGuillemets.Match(MonTexteNB)
             Frm1.BarNB.Maximum = Regex.Matches(Frm1.RTB.Text, """").Count
-            Do While ProchainePochette.Success
+            Do While ProchainGuillemet.Success
                 Frm1.Lab_NB3.Text = ""
                 Frm1.NB3.Enabled = False : Frm1.NB_OK.Enabled = False : MesImages(Frm1.NB_OK, "Valider4.gif")
                 MesImages(Frm1.NB3, "Coche4.gif") : Frm1.TabCar.Enabled = True : MesImages(Frm1.TabCar, "TableCaract1.gif")
@@ -254,11 +254,11 @@ Friend Module M3_Guillemets
                 SortTrop = False
 
                 If Not SortTrop Then
-                    Dim Avant As Group = ProchainePochette.Groups(1)
-                    Dim Apres As Group = ProchainePochette.Groups(2)
+                    Dim Avant As Group = ProchainGuillemet.Groups(1)
+                    Dim Apres As Group = ProchainGuillemet.Groups(2)
 
                     ChoixGuillets = Nothing
-                    Frm1.RTB.Find(ProchainePochette.ToString, ProchainePochette.Index, RichTextBoxFinds.None)
+                    Frm1.RTB.Find(ProchainGuillemet.ToString, ProchainGuillemet.Index, RichTextBoxFinds.None)
                     Do
                         Frm1.Lab_NB3.Text = Chr(171) & " ou " & Chr(187) & " ?"
                         Frm1.Lab_NB3.Enabled = True
@@ -295,9 +295,9 @@ Friend Module M3_Guillemets
                         End If
                     Loop
                     If ACT_NB3 Then ChoixGuillets = Frm1.Lab_NB3.Text
-                    Frm1.RTB.Text = Frm1.RTB.Text.Substring(0, ProchainePochette.Index) & Replace(Frm1.RTB.Text, ProchainePochette.ToString, ChoixGuillets, ProchainePochette.Index + 1, 1, CompareMethod.Binary)
+                    Frm1.RTB.Text = Frm1.RTB.Text.Substring(0, ProchainGuillemet.Index) & Replace(Frm1.RTB.Text, ProchainGuillemet.ToString, ChoixGuillets, ProchainGuillemet.Index + 1, 1, CompareMethod.Binary)
                 End If
-                ProchainePochette = ProchainePochette.NextMatch()
+                ProchainGuillemet = ProchainGuillemet.NextMatch()
             Loop
         End If
         Frm1.BarNB.Value = 0

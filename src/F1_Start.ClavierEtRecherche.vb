@@ -451,16 +451,16 @@ Partial Public Class F1_Start
                 Dim TrouverRegex As Match = RegexRecherche.Match(sourceStr)
                 ' Regex.Replace does not report how many replacements it made, so the matches are
                 ' counted first on the unchanged text.
-                Dim ptt As Integer = 0
+                nbRemplacements = 0
                 While TrouverRegex.Success
-                    ptt = ptt + 1
+                    nbRemplacements = nbRemplacements + 1
                     TrouverRegex = TrouverRegex.NextMatch
                 End While
                 RegexReplace = RegexReplace.Replace("\n", Chr(10))
                 ' RightToLeft is never added here; replacing every match does not depend on
                 ' direction.
                 Frm1.RTB.Text = Regex.Replace(sourceStr, Me.Find.Text, RegexReplace, Opt)
-                MsgBox("Nombre de remplacements effectués : " & ptt)
+                MsgBox("Nombre de remplacements effectués : " & nbRemplacements)
             End If
         End If
         Me.Rechercher.Enabled = True

@@ -131,7 +131,7 @@ Partial Public Class F1_Start
             MesImages(Mail, "Mail4.gif")
 
             ' Infos2 lists step names and Infos3 their statuses, one line each, so the two stay
-            ' side by side. Variable2 and Variable3 hold the finished lines. A step appends "..."
+            ' side by side. Etapes and Statuts hold the finished lines. A step appends "..."
             ' and then swaps it for its status, e.g. "OK" & vbCrLf & "..." becomes "OK" & vbCrLf &
             ' "Annulé".
             Infos2.Text = "Espaces dans le texte"
@@ -149,136 +149,136 @@ Partial Public Class F1_Start
                 Infos3.Text = "OK"
             End If
 
-            Dim Variable2 As String = Infos2.Text
-            Dim Variable3 As String = Infos3.Text
+            Dim Etapes As String = Infos2.Text
+            Dim Statuts As String = Infos3.Text
 
             Application.DoEvents()
             ' The first DoEvents repaints the last status; the second shows the new step name
             ' before the step starts.
-            Infos2.Text = Variable2 & vbCr & vbLf & "Correction des balises"
-            Infos3.Text = Variable3 & vbCr & vbLf & "..."
+            Infos2.Text = Etapes & vbCr & vbLf & "Correction des balises"
+            Infos3.Text = Statuts & vbCr & vbLf & "..."
             Application.DoEvents()
             CorrBalises()
             If AnnulerCorr = True Then
-                Infos3.Text = Variable3 & vbCr & vbLf & "Annulé"
+                Infos3.Text = Statuts & vbCr & vbLf & "Annulé"
             Else
-                Infos3.Text = Variable3 & vbCr & vbLf & "OK"
+                Infos3.Text = Statuts & vbCr & vbLf & "OK"
             End If
 
-            Variable2 = Infos2.Text
-            Variable3 = Infos3.Text
+            Etapes = Infos2.Text
+            Statuts = Infos3.Text
             Application.DoEvents()
-            Infos2.Text = Variable2 & vbCr & vbLf & "Corrections divers"
-            Infos3.Text = Variable3 & vbCr & vbLf & "..."
+            Infos2.Text = Etapes & vbCr & vbLf & "Corrections divers"
+            Infos3.Text = Statuts & vbCr & vbLf & "..."
             Application.DoEvents()
             DATA_Rempl("Divers.dat")
             If AnnulerCorr = True Then
-                Infos3.Text = Variable3 & vbCr & vbLf & "Annulé"
+                Infos3.Text = Statuts & vbCr & vbLf & "Annulé"
             Else
-                Infos3.Text = Variable3 & vbCr & vbLf & "OK"
+                Infos3.Text = Statuts & vbCr & vbLf & "OK"
             End If
-            Variable2 = Infos2.Text
-            Variable3 = Infos3.Text
+            Etapes = Infos2.Text
+            Statuts = Infos3.Text
             Application.DoEvents()
 
             ' Only one direction of the l/I correction runs, chosen by SelectAutom_LversI.
             If SelectAutom_LversI = True Then
-                Infos2.Text = Variable2 & vbCr & vbLf & "Correction des l en I"
-                Infos3.Text = Variable3 & vbCr & vbLf & "..."
+                Infos2.Text = Etapes & vbCr & vbLf & "Correction des l en I"
+                Infos3.Text = Statuts & vbCr & vbLf & "..."
                 Application.DoEvents()
                 LapinEnIguane()
                 If AnnulerCorr = True Then
-                    Infos3.Text = Variable3 & vbCr & vbLf & "Annulé"
+                    Infos3.Text = Statuts & vbCr & vbLf & "Annulé"
                 Else
-                    Infos3.Text = Variable3 & vbCr & vbLf & "OK"
+                    Infos3.Text = Statuts & vbCr & vbLf & "OK"
                 End If
-                Variable2 = Infos2.Text
-                Variable3 = Infos3.Text
+                Etapes = Infos2.Text
+                Statuts = Infos3.Text
                 Application.DoEvents()
             Else
-                Infos2.Text = Variable2 & vbCr & vbLf & "Correction des I en l"
-                Infos3.Text = Variable3 & vbCr & vbLf & "..."
+                Infos2.Text = Etapes & vbCr & vbLf & "Correction des I en l"
+                Infos3.Text = Statuts & vbCr & vbLf & "..."
                 Application.DoEvents()
                 IguaneEnLapin()
                 If AnnulerCorr = True Then
-                    Infos3.Text = Variable3 & vbCr & vbLf & "Annulé"
+                    Infos3.Text = Statuts & vbCr & vbLf & "Annulé"
                 Else
-                    Infos3.Text = Variable3 & vbCr & vbLf & "OK"
+                    Infos3.Text = Statuts & vbCr & vbLf & "OK"
                 End If
-                Variable2 = Infos2.Text
-                Variable3 = Infos3.Text
+                Etapes = Infos2.Text
+                Statuts = Infos3.Text
                 Application.DoEvents()
             End If
 
-            Infos2.Text = Variable2 & vbCr & vbLf & "Guillemets droits"
-            Infos3.Text = Variable3 & vbCr & vbLf & "..."
+            Infos2.Text = Etapes & vbCr & vbLf & "Guillemets droits"
+            Infos3.Text = Statuts & vbCr & vbLf & "..."
             Application.DoEvents()
             ' MonDrapeau is set to True before the step; if it comes back False the step is
             ' reported as "Quitté" rather than "OK".
             MonDrapeau = True
             GuillGen()
             If AnnulerCorr = True Then
-                Infos3.Text = Variable3 & vbCr & vbLf & "Annulé"
+                Infos3.Text = Statuts & vbCr & vbLf & "Annulé"
             ElseIf MonDrapeau = True Then
-                Infos3.Text = Variable3 & vbCr & vbLf & "OK"
+                Infos3.Text = Statuts & vbCr & vbLf & "OK"
             Else
-                Infos3.Text = Variable3 & vbCr & vbLf & "Quitté"
+                Infos3.Text = Statuts & vbCr & vbLf & "Quitté"
             End If
-            Variable2 = Infos2.Text
-            Variable3 = Infos3.Text
+            Etapes = Infos2.Text
+            Statuts = Infos3.Text
             Application.DoEvents()
 
             If ACT_PC = True Then
                 ' A step runs only when its registry value is exactly "OUI"; any other value skips
                 ' it.
                 If BdR.LireParametreDansRegistre("PC.OPTION.MAJUSC") = "OUI" Then
-                    Infos2.Text = Variable2 & vbCr & vbLf & "Accentuation des majuscules"
-                    Infos3.Text = Variable3 & vbCr & vbLf & "..."
+                    Infos2.Text = Etapes & vbCr & vbLf & "Accentuation des majuscules"
+                    Infos3.Text = Statuts & vbCr & vbLf & "..."
                     Application.DoEvents()
                     ' The Majuscules.dat replacements run before Aaccentue, within one reported
                     ' step.
                     DATA_Rempl("Majuscules.dat")
                     Aaccentue()
                     If AnnulerCorr = True Then
-                        Infos3.Text = Variable3 & vbCr & vbLf & "Annulé"
+                        Infos3.Text = Statuts & vbCr & vbLf & "Annulé"
                     Else
-                        Infos3.Text = Variable3 & vbCr & vbLf & "OK"
+                        Infos3.Text = Statuts & vbCr & vbLf & "OK"
                     End If
-                    Variable2 = Infos2.Text
-                    Variable3 = Infos3.Text
+                    Etapes = Infos2.Text
+                    Statuts = Infos3.Text
                     Application.DoEvents()
                 End If
 
                 If BdR.LireParametreDansRegistre("PC.OPTION.SPEC") = "OUI" Then
-                    Infos2.Text = Variable2 & vbCr & vbLf & "Création des caractères spéciaux"
-                    Infos3.Text = Variable3 & vbCr & vbLf & "..."
+                    Infos2.Text = Etapes & vbCr & vbLf & "Création des caractères spéciaux"
+                    Infos3.Text = Statuts & vbCr & vbLf & "..."
                     Application.DoEvents()
                     DATA_Rempl("Speciaux.dat")
                     If AnnulerCorr = True Then
-                        Infos3.Text = Variable3 & vbCr & vbLf & "Annulé"
+                        Infos3.Text = Statuts & vbCr & vbLf & "Annulé"
                     Else
-                        Infos3.Text = Variable3 & vbCr & vbLf & "OK"
+                        Infos3.Text = Statuts & vbCr & vbLf & "OK"
                     End If
-                    Variable2 = Infos2.Text
-                    Variable3 = Infos3.Text
+                    Etapes = Infos2.Text
+                    Statuts = Infos3.Text
                     Application.DoEvents()
                 End If
 
                 If BdR.LireParametreDansRegistre("PC.OPTION.NB") = "OUI" Then
-                    Infos2.Text = Variable2 & vbCr & vbLf & "Espaces dans les nombres"
-                    Infos3.Text = Variable3 & vbCr & vbLf & "..."
+                    Infos2.Text = Etapes & vbCr & vbLf & "Espaces dans les nombres"
+                    Infos3.Text = Statuts & vbCr & vbLf & "..."
                     Application.DoEvents()
                     MonDrapeau = True
                     EspacesNb()
                     If AnnulerCorr = True Then
-                        Infos3.Text = Variable3 & vbCr & vbLf & "Annulé"
+                        Infos3.Text = Statuts & vbCr & vbLf & "Annulé"
                     ElseIf MonDrapeau = True Then
-                        Infos3.Text = Variable3 & vbCr & vbLf & "OK"
+                        Infos3.Text = Statuts & vbCr & vbLf & "OK"
                     Else
-                        Infos3.Text = Variable3 & vbCr & vbLf & "Quitté"
+                        Infos3.Text = Statuts & vbCr & vbLf & "Quitté"
                     End If
-                    Variable2 = Infos2.Text
-                    Variable3 = Infos3.Text
+                    Etapes = Infos2.Text
+                    Statuts = Infos3.Text
                     Application.DoEvents()
                 End If
             End If
@@ -289,65 +289,65 @@ Partial Public Class F1_Start
                 ' neither.
                 Select Case BdR.LireParametreDansRegistre("PLAT.MODELE")
                     Case "KiSS DP-1000 firmware 2.76"
-                        Infos2.Text = Variable2 & vbCr & vbLf & "Suppression des balises"
-                        Infos3.Text = Variable3 & vbCr & vbLf & "..."
+                        Infos2.Text = Etapes & vbCr & vbLf & "Suppression des balises"
+                        Infos3.Text = Statuts & vbCr & vbLf & "..."
                         Application.DoEvents()
                         SupprBalises()
                         If AnnulerCorr = True Then
-                            Infos3.Text = Variable3 & vbCr & vbLf & "Annulé"
+                            Infos3.Text = Statuts & vbCr & vbLf & "Annulé"
                         Else
-                            Infos3.Text = Variable3 & vbCr & vbLf & "OK"
+                            Infos3.Text = Statuts & vbCr & vbLf & "OK"
                         End If
-                        Variable2 = Infos2.Text
-                        Variable3 = Infos3.Text
+                        Etapes = Infos2.Text
+                        Statuts = Infos3.Text
                         Application.DoEvents()
                         ' This step name spans two lines, so Infos3 gets an extra empty line to
                         ' keep its status level with the second line of the name.
-                        Infos2.Text = Variable2 & vbCr & vbLf & "Suppr. des caract. incompatibles" & vbCr & vbLf & "    avec les platines"
-                        Infos3.Text = Variable3 & vbCr & vbLf & vbCr & vbLf & "..."
+                        Infos2.Text = Etapes & vbCr & vbLf & "Suppr. des caract. incompatibles" & vbCr & vbLf & "    avec les platines"
+                        Infos3.Text = Statuts & vbCr & vbLf & vbCr & vbLf & "..."
                         Application.DoEvents()
                         PlatineKiss()
                         If AnnulerCorr = True Then
-                            Infos3.Text = Variable3 & vbCr & vbLf & vbCr & vbLf & "Annulé"
+                            Infos3.Text = Statuts & vbCr & vbLf & vbCr & vbLf & "Annulé"
                         Else
-                            Infos3.Text = Variable3 & vbCr & vbLf & vbCr & vbLf & "OK"
+                            Infos3.Text = Statuts & vbCr & vbLf & vbCr & vbLf & "OK"
                         End If
-                        Variable2 = Infos2.Text
-                        Variable3 = Infos3.Text
+                        Etapes = Infos2.Text
+                        Statuts = Infos3.Text
                         Application.DoEvents()
                     Case "Autre"
                         If BdR.LireParametreDansRegistre("PLAT.OPTION.BALISE") = "OUI" Then
-                            Infos2.Text = Variable2 & vbCr & vbLf & "Suppression des balises"
-                            Infos3.Text = Variable3 & vbCr & vbLf & "..."
+                            Infos2.Text = Etapes & vbCr & vbLf & "Suppression des balises"
+                            Infos3.Text = Statuts & vbCr & vbLf & "..."
                             Application.DoEvents()
                             SupprBalises()
                             If AnnulerCorr = True Then
-                                Infos3.Text = Variable3 & vbCr & vbLf & "Annulé"
+                                Infos3.Text = Statuts & vbCr & vbLf & "Annulé"
                             Else
-                                Infos3.Text = Variable3 & vbCr & vbLf & "OK"
+                                Infos3.Text = Statuts & vbCr & vbLf & "OK"
                             End If
-                            Variable2 = Infos2.Text
-                            Variable3 = Infos3.Text
+                            Etapes = Infos2.Text
+                            Statuts = Infos3.Text
                             Application.DoEvents()
                         End If
                 End Select
 
                 ' Number spacing for the player runs whatever the model value is.
                 If BdR.LireParametreDansRegistre("PLAT.OPTION.NB") = "OUI" Then
-                    Infos2.Text = Variable2 & vbCr & vbLf & "Espaces dans les nombres"
-                    Infos3.Text = Variable3 & vbCr & vbLf & "..."
+                    Infos2.Text = Etapes & vbCr & vbLf & "Espaces dans les nombres"
+                    Infos3.Text = Statuts & vbCr & vbLf & "..."
                     Application.DoEvents()
                     MonDrapeau = True
                     EspacesNb()
                     If AnnulerCorr = True Then
-                        Infos3.Text = Variable3 & vbCr & vbLf & "Annulé"
+                        Infos3.Text = Statuts & vbCr & vbLf & "Annulé"
                     ElseIf MonDrapeau = True Then
-                        Infos3.Text = Variable3 & vbCr & vbLf & "OK"
+                        Infos3.Text = Statuts & vbCr & vbLf & "OK"
                     Else
-                        Infos3.Text = Variable3 & vbCr & vbLf & "Quitté"
+                        Infos3.Text = Statuts & vbCr & vbLf & "Quitté"
                     End If
-                    Variable2 = Infos2.Text
-                    Variable3 = Infos3.Text
+                    Etapes = Infos2.Text
+                    Statuts = Infos3.Text
                     Application.DoEvents()
                 End If
             End If
@@ -363,30 +363,30 @@ Partial Public Class F1_Start
 
                     Select Case BdR.LireParametreDansRegistre("PC.ORTHOG.CB")
                         Case "MS Word"
-                            Infos2.Text = Variable2 & vbCr & vbLf & "Lancement de Word"
-                            Infos3.Text = Variable3 & vbCr & vbLf & "..."
+                            Infos2.Text = Etapes & vbCr & vbLf & "Lancement de Word"
+                            Infos3.Text = Statuts & vbCr & vbLf & "..."
                             Application.DoEvents()
                             ' For the Word step a False MonDrapeau is reported as "Echec", not
                             ' "Quitté".
                             MonDrapeau = True
                             Word_Orthog(PathS & "\" & NomFichier, True)
-                            Infos2.Text = Variable2 & vbCr & vbLf & "Correction orthographique"
+                            Infos2.Text = Etapes & vbCr & vbLf & "Correction orthographique"
                             If AnnulerCorr = True Then
-                                Infos3.Text = Variable3 & vbCr & vbLf & "Annulé"
+                                Infos3.Text = Statuts & vbCr & vbLf & "Annulé"
                             ElseIf MonDrapeau = True Then
-                                Infos3.Text = Variable3 & vbCr & vbLf & "OK"
+                                Infos3.Text = Statuts & vbCr & vbLf & "OK"
                             Else
-                                Infos3.Text = Variable3 & vbCr & vbLf & "Echec"
+                                Infos3.Text = Statuts & vbCr & vbLf & "Echec"
                             End If
-                            Variable2 = Infos2.Text
-                            Variable3 = Infos3.Text
+                            Etapes = Infos2.Text
+                            Statuts = Infos3.Text
                             Application.DoEvents()
                         Case "NetSpell"
                             ' Set before SpellCheck is called; if starting the check fails, the
                             ' catch below asks whether the dictionary is in place.
                             WordDictionary.DictionaryFolder = PATH_DALRIRA & "\data\"
-                            Infos2.Text = Variable2 & vbCr & vbLf & "Orthographe : NetSpell"
-                            Infos3.Text = Variable3 & vbCr & vbLf & "..."
+                            Infos2.Text = Etapes & vbCr & vbLf & "Orthographe : NetSpell"
+                            Infos3.Text = Statuts & vbCr & vbLf & "..."
                             ORTHOG.Enabled = True
                             Ignore.Enabled = False
                             IgnoreAll.Enabled = False
@@ -426,7 +426,7 @@ Partial Public Class F1_Start
                                     RTB.Focus()
                                 Catch ex As Exception
                                     MsgBox("Echec lors du lancement de NetSpell, le dictionnaire est-il à sa place ?")
-                                    Infos3.Text = Variable3 & vbCr & vbLf & "Echec"
+                                    Infos3.Text = Statuts & vbCr & vbLf & "Echec"
                                     ' No check runs, so nothing will end it: the wait below is
                                     ' skipped and the step is not reported as OK.
                                     EndSpellChecker = True
@@ -451,12 +451,12 @@ Partial Public Class F1_Start
                                 ' file before the remaining steps run.
                                 RTB.SaveFile(PathS & "\" & NomFichier, RichTextBoxStreamType.PlainText)
                                 If MonDrapeau = True Then
-                                    Infos3.Text = Variable3 & vbCr & vbLf & "OK"
+                                    Infos3.Text = Statuts & vbCr & vbLf & "OK"
                                 Else
-                                    Infos3.Text = Variable3 & vbCr & vbLf & "Quitté"
+                                    Infos3.Text = Statuts & vbCr & vbLf & "Quitté"
                                 End If
                             Else
-                                Infos3.Text = Variable3 & vbCr & vbLf & "Annulé"
+                                Infos3.Text = Statuts & vbCr & vbLf & "Annulé"
                             End If
                             ' The spelling panel is cleared and greyed out in every outcome,
                             ' including a cancelled run.
@@ -470,8 +470,8 @@ Partial Public Class F1_Start
                             MesImages(AddWord, "Ajouter4.gif")
                             MesImages(NetSpell_Cancel, "Annuler4.gif")
                             MesImages(SauverNetSpell, "ModifManuelle4.gif")
-                            Variable2 = Infos2.Text
-                            Variable3 = Infos3.Text
+                            Etapes = Infos2.Text
+                            Statuts = Infos3.Text
                             Application.DoEvents()
                         Case Else
                             MsgBox("Le correcteur d'orthographe spécifié n'est pas correct")
@@ -480,21 +480,21 @@ Partial Public Class F1_Start
 
                 ' Chevron quotes for the computer target run after the spell check.
                 If BdR.LireParametreDansRegistre("PC.OPTION.GUILL.FR") = "OUI" Then
-                    Infos2.Text = Variable2 & vbCr & vbLf & "Guillemets en chevron"
-                    Infos3.Text = Variable3 & vbCr & vbLf & "..."
+                    Infos2.Text = Etapes & vbCr & vbLf & "Guillemets en chevron"
+                    Infos3.Text = Statuts & vbCr & vbLf & "..."
                     Application.DoEvents()
                     MonDrapeau = True
                     GuillFr()
                     If AnnulerCorr = True Then
-                        Infos3.Text = Variable3 & vbCr & vbLf & "Annulé"
+                        Infos3.Text = Statuts & vbCr & vbLf & "Annulé"
                     ElseIf MonDrapeau = True Then
-                        Infos3.Text = Variable3 & vbCr & vbLf & "OK"
+                        Infos3.Text = Statuts & vbCr & vbLf & "OK"
                     Else
-                        Infos3.Text = Variable3 & vbCr & vbLf & "Quitté"
+                        Infos3.Text = Statuts & vbCr & vbLf & "Quitté"
                     End If
 
-                    Variable2 = Infos2.Text
-                    Variable3 = Infos3.Text
+                    Etapes = Infos2.Text
+                    Statuts = Infos3.Text
                     Application.DoEvents()
                 End If
             End If
@@ -505,26 +505,26 @@ Partial Public Class F1_Start
 
                     Select Case BdR.LireParametreDansRegistre("PLAT.ORTHOG.CB")
                         Case "MS Word"
-                            Infos2.Text = Variable2 & vbCr & vbLf & "Lancement de Word"
-                            Infos3.Text = Variable3 & vbCr & vbLf & "..."
+                            Infos2.Text = Etapes & vbCr & vbLf & "Lancement de Word"
+                            Infos3.Text = Statuts & vbCr & vbLf & "..."
                             Application.DoEvents()
                             MonDrapeau = True
                             Word_Orthog(PathS & "\" & NomFichier, True)
-                            Infos2.Text = Variable2 & vbCr & vbLf & "Correction orthographique"
+                            Infos2.Text = Etapes & vbCr & vbLf & "Correction orthographique"
                             If AnnulerCorr = True Then
-                                Infos3.Text = Variable3 & vbCr & vbLf & "Annulé"
+                                Infos3.Text = Statuts & vbCr & vbLf & "Annulé"
                             ElseIf MonDrapeau = True Then
-                                Infos3.Text = Variable3 & vbCr & vbLf & "OK"
+                                Infos3.Text = Statuts & vbCr & vbLf & "OK"
                             Else
-                                Infos3.Text = Variable3 & vbCr & vbLf & "Echec"
+                                Infos3.Text = Statuts & vbCr & vbLf & "Echec"
                             End If
-                            Variable2 = Infos2.Text
-                            Variable3 = Infos3.Text
+                            Etapes = Infos2.Text
+                            Statuts = Infos3.Text
                             Application.DoEvents()
                         Case "NetSpell"
                             WordDictionary.DictionaryFolder = PATH_DALRIRA & "\data\"
-                            Infos2.Text = Variable2 & vbCr & vbLf & "Orthographe : NetSpell"
-                            Infos3.Text = Variable3 & vbCr & vbLf & "..."
+                            Infos2.Text = Etapes & vbCr & vbLf & "Orthographe : NetSpell"
+                            Infos3.Text = Statuts & vbCr & vbLf & "..."
                             ORTHOG.Enabled = True
                             Ignore.Enabled = False
                             IgnoreAll.Enabled = False
@@ -555,7 +555,7 @@ Partial Public Class F1_Start
                                     RTB.Focus()
                                 Catch ex As Exception
                                     MsgBox("Echec lors du lancement de NetSpell, le dictionnaire est-il à sa place ?")
-                                    Infos3.Text = Variable3 & vbCr & vbLf & "Echec"
+                                    Infos3.Text = Statuts & vbCr & vbLf & "Echec"
                                     EndSpellChecker = True
                                     MonDrapeau = False
                                 End Try
@@ -574,12 +574,12 @@ Partial Public Class F1_Start
                                 RTB.SaveFile(PathS & "\" & NomFichier, RichTextBoxStreamType.PlainText)
 
                                 If MonDrapeau = True Then
-                                    Infos3.Text = Variable3 & vbCr & vbLf & "OK"
+                                    Infos3.Text = Statuts & vbCr & vbLf & "OK"
                                 Else
-                                    Infos3.Text = Variable3 & vbCr & vbLf & "Quitté"
+                                    Infos3.Text = Statuts & vbCr & vbLf & "Quitté"
                                 End If
                             Else
-                                Infos3.Text = Variable3 & vbCr & vbLf & "Annulé"
+                                Infos3.Text = Statuts & vbCr & vbLf & "Annulé"
                             End If
                             Word.Text = ""
                             NetSpell_Corrections.Items.Clear()
@@ -591,8 +591,8 @@ Partial Public Class F1_Start
                             MesImages(AddWord, "Ajouter4.gif")
                             MesImages(NetSpell_Cancel, "Annuler4.gif")
                             MesImages(SauverNetSpell, "ModifManuelle4.gif")
-                            Variable2 = Infos2.Text
-                            Variable3 = Infos3.Text
+                            Etapes = Infos2.Text
+                            Statuts = Infos3.Text
                             Application.DoEvents()
                         Case Else
                             MsgBox("Le correcteur d'orthographe spécifié n'est pas correct")
@@ -606,64 +606,64 @@ Partial Public Class F1_Start
                         Exit Select
                     Case "Autre"
                         If BdR.LireParametreDansRegistre("PLAT.OPTION.GUILL.FR") = "OUI" Then
-                            Infos2.Text = Variable2 & vbCr & vbLf & "Guillemets en chevron"
-                            Infos3.Text = Variable3 & vbCr & vbLf & "..."
+                            Infos2.Text = Etapes & vbCr & vbLf & "Guillemets en chevron"
+                            Infos3.Text = Statuts & vbCr & vbLf & "..."
                             Application.DoEvents()
                             MonDrapeau = True
                             GuillFr()
                             If AnnulerCorr = True Then
-                                Infos3.Text = Variable3 & vbCr & vbLf & "Annulé"
+                                Infos3.Text = Statuts & vbCr & vbLf & "Annulé"
                             ElseIf MonDrapeau = True Then
-                                Infos3.Text = Variable3 & vbCr & vbLf & "OK"
+                                Infos3.Text = Statuts & vbCr & vbLf & "OK"
                             Else
-                                Infos3.Text = Variable3 & vbCr & vbLf & "Quitté"
+                                Infos3.Text = Statuts & vbCr & vbLf & "Quitté"
                             End If
-                            Variable2 = Infos2.Text
-                            Variable3 = Infos3.Text
+                            Etapes = Infos2.Text
+                            Statuts = Infos3.Text
                             Application.DoEvents()
                         End If
                         If BdR.LireParametreDansRegistre("PLAT.OPTION.MAJUSC") = "OUI" Then
-                            Infos2.Text = Variable2 & vbCr & vbLf & "Accentuation des majuscules"
-                            Infos3.Text = Variable3 & vbCr & vbLf & "..."
+                            Infos2.Text = Etapes & vbCr & vbLf & "Accentuation des majuscules"
+                            Infos3.Text = Statuts & vbCr & vbLf & "..."
                             Application.DoEvents()
                             DATA_Rempl("Majuscules.dat")
                             Aaccentue()
                             If AnnulerCorr = True Then
-                                Infos3.Text = Variable3 & vbCr & vbLf & "Annulé"
+                                Infos3.Text = Statuts & vbCr & vbLf & "Annulé"
                             Else
-                                Infos3.Text = Variable3 & vbCr & vbLf & "OK"
+                                Infos3.Text = Statuts & vbCr & vbLf & "OK"
                             End If
-                            Variable2 = Infos2.Text
-                            Variable3 = Infos3.Text
+                            Etapes = Infos2.Text
+                            Statuts = Infos3.Text
                             Application.DoEvents()
                         End If
                         If BdR.LireParametreDansRegistre("PLAT.OPTION.SPEC") = "OUI" Then
-                            Infos2.Text = Variable2 & vbCr & vbLf & "Création des caractères spéciaux"
-                            Infos3.Text = Variable3 & vbCr & vbLf & "..."
+                            Infos2.Text = Etapes & vbCr & vbLf & "Création des caractères spéciaux"
+                            Infos3.Text = Statuts & vbCr & vbLf & "..."
                             Application.DoEvents()
                             DATA_Rempl("Speciaux.dat")
                             If AnnulerCorr = True Then
-                                Infos3.Text = Variable3 & vbCr & vbLf & "Annulé"
+                                Infos3.Text = Statuts & vbCr & vbLf & "Annulé"
                             Else
-                                Infos3.Text = Variable3 & vbCr & vbLf & "OK"
+                                Infos3.Text = Statuts & vbCr & vbLf & "OK"
                             End If
-                            Variable2 = Infos2.Text
-                            Variable3 = Infos3.Text
+                            Etapes = Infos2.Text
+                            Statuts = Infos3.Text
                             Application.DoEvents()
                         End If
                         ' PlatineAutre runs after Majuscules.dat and Speciaux.dat, so characters
                         ' those steps add also pass through it.
-                        Infos2.Text = Variable2 & vbCr & vbLf & "Suppr. des caract. incompatibles" & vbCr & vbLf & "    avec les platines"
-                        Infos3.Text = Variable3 & vbCr & vbLf & vbCr & vbLf & "..."
+                        Infos2.Text = Etapes & vbCr & vbLf & "Suppr. des caract. incompatibles" & vbCr & vbLf & "    avec les platines"
+                        Infos3.Text = Statuts & vbCr & vbLf & vbCr & vbLf & "..."
                         Application.DoEvents()
                         PlatineAutre()
                         If AnnulerCorr = True Then
-                            Infos3.Text = Variable3 & vbCr & vbLf & vbCr & vbLf & "Annulé"
+                            Infos3.Text = Statuts & vbCr & vbLf & vbCr & vbLf & "Annulé"
                         Else
-                            Infos3.Text = Variable3 & vbCr & vbLf & vbCr & vbLf & "OK"
+                            Infos3.Text = Statuts & vbCr & vbLf & vbCr & vbLf & "OK"
                         End If
-                        Variable2 = Infos2.Text
-                        Variable3 = Infos3.Text
+                        Etapes = Infos2.Text
+                        Statuts = Infos3.Text
                         Application.DoEvents()
                 End Select
             End If
@@ -690,8 +690,8 @@ Partial Public Class F1_Start
             Else
                 Infos2.Text = Infos2.Text & vbCr & vbLf & vbCr & vbLf & "Nettoyage effectué !"
             End If
-            Variable2 = ""
-            Variable3 = ""
+            Etapes = ""
+            Statuts = ""
 
             OPTIONS.Enabled = True
             QUITTER.Enabled = True

@@ -145,21 +145,21 @@ Partial Public Class F1_Start
     End Sub
 
     ''' <summary>
-    ''' Runs a two-phase blink. x flips on every tick, so NB_OK alternates between Valider3 and
-    ''' Valider1 each tick, while y flips only on the ticks where x was True.
+    ''' Runs a two-phase blink. Allumer flips on every tick, so NB_OK alternates between Valider3
+    ''' and Valider1 each tick, while Biper flips only on the ticks where Allumer was True.
     ''' </summary>
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
 
-        If x = True Then 'Si c'est vrai alors
-            If y = True Then 'Si c'est vrai alors
-                ' Both flags start False, so the beep falls on ticks 4, 8, 12 and so on, once
-                ' every four ticks, and only while BipCB is unchecked.
+        If Allumer = True Then 'Si c'est vrai alors
+            If Biper = True Then 'Si c'est vrai alors
+                ' Both flags start True, so the beep falls on ticks 1, 5, 9 and so on, once every
+                ' four ticks, and only while BipCB is unchecked.
                 If BipCB.Checked = False Then
                     Beep()
                 End If
-                y = False 'j'attribue la valeur Faux
+                Biper = False 'j'attribue la valeur Faux
             Else
-                y = True 'j'attribue la valeur Vrai
+                Biper = True 'j'attribue la valeur Vrai
             End If
             MesImages(NB_OK, "Valider3.gif")
             ' On each lit phase Frm1's search tab is switched back to the correction tab, so the
@@ -167,10 +167,10 @@ Partial Public Class F1_Start
             If Frm1.TabControl.SelectedTab Is Frm1.RechercherRemplacer Then
                 Frm1.TabControl.SelectedTab = Frm1.CorrSA
             End If
-            x = False 'j'attribue la valeur Faux
+            Allumer = False 'j'attribue la valeur Faux
         Else
             MesImages(NB_OK, "Valider1.gif")
-            x = True
+            Allumer = True
         End If
 
 

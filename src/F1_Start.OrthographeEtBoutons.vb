@@ -412,7 +412,7 @@ Partial Public Class F1_Start
         MesImages(RemplacerTt, "RemplacerTout4.gif")
         ' These strings are reused for both tooltips. Every branch reassigns them, so no PC value
         ' carries over into the platine text.
-        Dim spectxt, majustxt, orthgtxt, guillmtstxt, firstTxt, balisetxt As String
+        Dim spectxt, majustxt, orthgtxt, guillmtstxt, nbtxt, balisetxt As String
         ' Only the exact value "OUI" counts as on. Any other stored value counts as off.
         If LireParametreDansRegistre("PC.OPTION.MAJUSC") = "OUI" Then
             majustxt = "     - Accentuation des majuscules (ACTIF)" + vbCrLf
@@ -430,9 +430,9 @@ Partial Public Class F1_Start
             guillmtstxt = "     - Guillemets français, en chevron" + vbCrLf
         End If
         If LireParametreDansRegistre("PC.OPTION.NB") = "OUI" Then
-            firstTxt = "     - Espaces dans les nombres (ACTIF)" + vbCrLf
+            nbtxt = "     - Espaces dans les nombres (ACTIF)" + vbCrLf
         Else
-            firstTxt = "     - Espaces dans les nombres" + vbCrLf
+            nbtxt = "     - Espaces dans les nombres" + vbCrLf
         End If
         If LireParametreDansRegistre("PC.OPTION.ORTHOG") = "OUI" Then
             ' No line break is added here because this line is always last in the tooltip.
@@ -440,7 +440,7 @@ Partial Public Class F1_Start
         Else
             orthgtxt = "     - Correction de l'orthographe"
         End If
-        ToolTip1.SetToolTip(PC, "Corrections pour PC :" + vbCrLf + " - Espaces dans le texte" + vbCrLf + " - Correction des balises" + vbCrLf + " - Fautes diverses..." + vbCrLf + " - Correction I vs L (automatique)" + vbCrLf + " - Guillemets droits" + vbCrLf + vbCrLf + "OPTIONS :" + vbCrLf + guillmtstxt + majustxt + spectxt + firstTxt + orthgtxt)
+        ToolTip1.SetToolTip(PC, "Corrections pour PC :" + vbCrLf + " - Espaces dans le texte" + vbCrLf + " - Correction des balises" + vbCrLf + " - Fautes diverses..." + vbCrLf + " - Correction I vs L (automatique)" + vbCrLf + " - Guillemets droits" + vbCrLf + vbCrLf + "OPTIONS :" + vbCrLf + guillmtstxt + majustxt + spectxt + nbtxt + orthgtxt)
         If LireParametreDansRegistre("PLAT.OPTION.MAJUSC") = "OUI" Then
             majustxt = "     - Accentuation des majuscules (ACTIF)" + vbCrLf
         Else
@@ -457,9 +457,9 @@ Partial Public Class F1_Start
             guillmtstxt = "     - Guillemets français, en chevron" + vbCrLf
         End If
         If LireParametreDansRegistre("PLAT.OPTION.NB") = "OUI" Then
-            firstTxt = "     - Espaces dans les nombres (ACTIF)" + vbCrLf
+            nbtxt = "     - Espaces dans les nombres (ACTIF)" + vbCrLf
         Else
-            firstTxt = "     - Espaces dans les nombres" + vbCrLf
+            nbtxt = "     - Espaces dans les nombres" + vbCrLf
         End If
         If LireParametreDansRegistre("PLAT.OPTION.ORTHOG") = "OUI" Then
             orthgtxt = "     - Correction de l'orthographe (ACTIF : " & LireParametreDansRegistre("PLAT.ORTHOG.CB") & ")"
@@ -471,7 +471,7 @@ Partial Public Class F1_Start
         Else
             balisetxt = "     - Suppression des balises" + vbCrLf
         End If
-        ToolTip1.SetToolTip(PLATINE, "Corrections pour PLATINES DE SALON :" & vbCrLf & " - Espaces dans le texte" & vbCrLf & " - Correction des balises" & vbCrLf & " - Fautes diverses..." & vbCrLf & " - Correction I vs L (automatique)" & vbCrLf & " - Guillemets droits" & vbCrLf & " - Suppression des caractères non pris en charge " & vbCrLf & "         par la platine " & Chr(171) & " " & LireParametreDansRegistre("PLAT.MODELE") & " " & Chr(187) & vbCrLf & vbCrLf & "OPTIONS :" & vbCrLf & balisetxt & guillmtstxt & majustxt & spectxt & firstTxt & orthgtxt)
+        ToolTip1.SetToolTip(PLATINE, "Corrections pour PLATINES DE SALON :" & vbCrLf & " - Espaces dans le texte" & vbCrLf & " - Correction des balises" & vbCrLf & " - Fautes diverses..." & vbCrLf & " - Correction I vs L (automatique)" & vbCrLf & " - Guillemets droits" & vbCrLf & " - Suppression des caractères non pris en charge " & vbCrLf & "         par la platine " & Chr(171) & " " & LireParametreDansRegistre("PLAT.MODELE") & " " & Chr(187) & vbCrLf & vbCrLf & "OPTIONS :" & vbCrLf & balisetxt & guillmtstxt & majustxt & spectxt & nbtxt & orthgtxt)
         Me.Text = "SubRip after him " + NumVersion + " - Equipe Exemple"
         ACT_Casse = False
         ACT_Mot = False

@@ -78,7 +78,7 @@ Partial Public Class F1_Start
     'FALSE : NON VISIBLE
     'Rubriques permettant de lancer un thread pour le spell Checking
     Friend EndSpellChecker As Boolean = False
-    Dim x As Boolean = True
-    Dim y As Boolean = True
+    Dim Allumer As Boolean = True
+    Dim Biper As Boolean = True
 
 End Class

@@ -587,12 +587,12 @@ Public Class F4_OptionsPLATINE
 #Region " F4_OptionsPLATINE_Closed"
 
     Private Sub F4_OptionsPLATINE_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
-        Dim A As String 'OPTION BALISES
-        Dim B As String 'OPTION GUILLEMETS
-        Dim C As String 'OPTION MAJUSCULES
-        Dim D As String 'OPTION NOMBRES
-        Dim F As String 'OPTION ORTHOGRAPHE
-        Dim G As String 'OPTION CARACTERES SPECIAUX
+        Dim OptBalises As String 'OPTION BALISES
+        Dim OptGuill As String 'OPTION GUILLEMETS
+        Dim OptMaj As String 'OPTION MAJUSCULES
+        Dim OptNb As String 'OPTION NOMBRES
+        Dim OptOrthog As String 'OPTION ORTHOGRAPHE
+        Dim OptSpec As String 'OPTION CARACTERES SPECIAUX
 
         'Si un correcteur est choisi, on le garde
         Select Case ORTHOG_CB.Text
@@ -654,49 +654,48 @@ Public Class F4_OptionsPLATINE
         'On lit la BDRegistre
         'OPTION MAJUSCULES
         If BdR.LireParametreDansRegistre("PLAT.OPTION.MAJUSC") = "OUI" Then
-            C = "     - Accentuation des majuscules (ACTIF)" & vbCrLf
+            OptMaj = "     - Accentuation des majuscules (ACTIF)" & vbCrLf
         Else
-            C = "     - Accentuation des majuscules" & vbCrLf
+            OptMaj = "     - Accentuation des majuscules" & vbCrLf
         End If
 
         'OPTION CARACTERES SPECIAUX
         If BdR.LireParametreDansRegistre("PLAT.OPTION.SPEC") = "OUI" Then
-            G = "     - Création des caractères spéciaux (ACTIF)" & vbCrLf
+            OptSpec = "     - Création des caractères spéciaux (ACTIF)" & vbCrLf
         Else
-            G = "     - Création des caractères spéciaux" & vbCrLf
+            OptSpec = "     - Création des caractères spéciaux" & vbCrLf
         End If
 
         'OPTION GUILLEMETS
         If BdR.LireParametreDansRegistre("PLAT.OPTION.GUILL.FR") = "OUI" Then
-            B = "     - Guillemets français, en chevron (ACTIF)" & vbCrLf
+            OptGuill = "     - Guillemets français, en chevron (ACTIF)" & vbCrLf
         Else
-            B = "     - Guillemets français, en chevron" & vbCrLf
+            OptGuill = "     - Guillemets français, en chevron" & vbCrLf
         End If
 
         'OPTION NOMBRES
         If BdR.LireParametreDansRegistre("PLAT.OPTION.NB") = "OUI" Then
-            D = "     - Espaces dans les nombres (ACTIF)" & vbCrLf
+            OptNb = "     - Espaces dans les nombres (ACTIF)" & vbCrLf
         Else
-            D = "     - Espaces dans les nombres" & vbCrLf
+            OptNb = "     - Espaces dans les nombres" & vbCrLf
         End If
 
         'OPTION ORTHOGRAPHE
         If BdR.LireParametreDansRegistre("PLAT.OPTION.ORTHOG") = "OUI" Then
             ' This is the last line of the tooltip, so unlike the other option lines it has no
             ' trailing line break.
-            F = "     - Correction de l'orthographe (ACTIF : " & BdR.LireParametreDansRegistre("PLAT.ORTHOG.CB") & ")"
+            OptOrthog = "     - Correction de l'orthographe (ACTIF : " & BdR.LireParametreDansRegistre("PLAT.ORTHOG.CB") & ")"
         Else
-            F = "     - Correction de l'orthographe"
+            OptOrthog = "     - Correction de l'orthographe"
         End If
 
         'OPTION BALISES
         If BdR.LireParametreDansRegistre("PLAT.OPTION.BALISE") = "OUI" Then
-            ' The option lines are joined as A, B, C, G, D, F, which gives tags, quotes, capitals,
-            ' special characters, numbers, spelling. That order differs from the order in which
-            ' the variables are filled here.
-            A = "     - Suppression des balises (ACTIF)" & vbCrLf
+            ' The option lines are joined as tags, quotes, capitals, special characters, numbers,
+            ' spelling. That order differs from the order in which the variables are filled here.
+            OptBalises = "     - Suppression des balises (ACTIF)" & vbCrLf
         Else
-            A = "     - Suppression des balises" & vbCrLf
+            OptBalises = "     - Suppression des balises" & vbCrLf
         End If
 
         'ECRITURE DU TOOLTIP
@@ -709,7 +708,7 @@ Public Class F4_OptionsPLATINE
                     " - Suppression des caractères non pris en charge " & vbCrLf & _
                     "         par la platine " & Chr(171) & " " & NomPlatine.Text & " " & Chr(187) & vbCrLf & vbCrLf & _
                     "OPTIONS :" & vbCrLf & _
-                A & B & C & G & D & F)
+                OptBalises & OptGuill & OptMaj & OptSpec & OptNb & OptOrthog)
 
         'ECRITURE DU MODELE DE PLATINE
         BdR.EcrireParametreDansRegistre("PLAT.MODELE", NomPlatine.Text)

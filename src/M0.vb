@@ -110,11 +110,11 @@ Module M0 ' Classe principale
 
     Friend Sub OuvrirFichier()
         ' Ouvre le fichier avec une fh de sélect et le prepare
-        Dim OpenFeed_ContenuTexte As String
-        Dim textOption As New OpenFileDialog
+        Dim ContenuTexte As String
+        Dim DialogueOuvrir As New OpenFileDialog
         Dim Nb, NbMaj As Integer
-        Dim aLongUneLigneText As Long
-        Dim ctb_EntreeVersFich As IO.FileInfo
+        Dim LongueurTexte As Long
+        Dim FichierEntree As IO.FileInfo
 
         ' This is reset on every call, so the caller sees only the result of this attempt.
         OuvertureCancel = False ' Réinitialise la variable
@@ -129,7 +129,7 @@ Module M0 ' Classe principale
 
         ' 1ère phase : Sélectionner le *.SRT source originale
         ' Ici on doit récupérer une variable avec le Path complet du Filename avct le *.srt
-        With textOption
+        With DialogueOuvrir
             .Filter = "Fichier SubRip (*.srt)|*.srt"
             .Title = "Sélectionnez le fichier de sous-titre à traiter"
             .ValidateNames = True
@@ -141,9 +141,9 @@ Module M0 ' Classe principale
             .InitialDirectory = PathE ' Specifie le repertoire (Path complet) du Name en cours
             .Multiselect = False ' Vrai, autorise la multisélection
         End With
-        Select Case textOption.ShowDialog ' Equivalent à une Form Dialog qui a traité ses infos
+        Select Case DialogueOuvrir.ShowDialog ' Equivalent à une Form Dialog qui a traité ses infos
             Case DialogResult.OK ' OK sélectionné ; Récupère le path du filename en cours
-                CheminALL = textOption.FileName
+                CheminALL = DialogueOuvrir.FileName
                 Chemin = Path.GetDirectoryName(CheminALL)
                 NomFichier = Path.GetFileName(CheminALL)
                 ' Example: "film.srt" gives "film (Avant DALRIRA 2.3).srt". Both parts assume a
@@ -174,9 +174,9 @@ Module M0 ' Classe principale
 
 
         ' Controle du fichier 
-        ctb_EntreeVersFich = New IO.FileInfo(CheminALL)
+        FichierEntree = New IO.FileInfo(CheminALL)
         ' This is checked before any copy, so an empty file leaves no backup and is not moved.
-        If ctb_EntreeVersFich.Length = 0 Then
+        If FichierEntree.Length = 0 Then
             MsgBox("Le fichier que vous cherchez à ouvrir est vide, l'opération est annulée")
             OuvertureCancel = True
             Exit Sub
@@ -272,7 +272,7 @@ Module M0 ' Classe principale
         End If
 
 
-        OpenFeed_ContenuTexte = Frm1.RTB.Text
+        ContenuTexte = Frm1.RTB.Text
 
         'Cette boucle compte le nombre de "II" majuscules dans le S/T
         ' Préinit le nombre de caractère
@@ -288,11 +288,11 @@ Module M0 ' Classe principale
             NbMaj += 1 ' La variable incrémentée atteindra le nombre d'occurrence
         Loop ' Fin du comptage de I
 
-        aLongUneLigneText = Len(OpenFeed_ContenuTexte) ' len de la chaîne S/T
+        LongueurTexte = Len(ContenuTexte) ' len de la chaîne S/T
 
         ' Example: 9150 characters with 10 "II" gives 10 > 10, false, so the flag becomes True;
         ' with 11 it becomes False. This is more than one "II" per 915 characters.
-        If NbMaj - 1 > aLongUneLigneText / 915 Then
+        If NbMaj - 1 > LongueurTexte / 915 Then
             SelectAutom_LversI = False
         Else
             SelectAutom_LversI = True
@@ -300,7 +300,7 @@ Module M0 ' Classe principale
     End Sub
 
     Friend Sub OuvrirFichierSansTraitement() ' Ouvre le fichier avec une fh de sélect et sans le traiter
-        Dim textOption As New OpenFileDialog
+        Dim DialogueOuvrir As New OpenFileDialog
 
         ' This is set before the dialog and not reset here, so it stays True even when the user
         ' cancels.
@@ -315,7 +315,7 @@ Module M0 ' Classe principale
 
         ' 1ère phase : Sélectionner le *.SRT source originale
         ' Ici on doit récupérer une variable avec le Path complet du Filename avct le *.srt
-        With textOption
+        With DialogueOuvrir
             .Filter = "Fichier SubRip (*.srt)|*.srt"
             .Title = "Sélectionnez le fichier de sous-titre à ouvrir"
             .ValidateNames = True
@@ -328,16 +328,16 @@ Module M0 ' Classe principale
             .Multiselect = False ' Vrai, autorise la multisélection
         End With
 
-        Select Case textOption.ShowDialog ' Equivalent à une Form Dialog qui a traité ses infos
+        Select Case DialogueOuvrir.ShowDialog ' Equivalent à une Form Dialog qui a traité ses infos
             Case DialogResult.OK ' OK sélectionné ; Récupère le path du filename en cours
-                CheminALL = textOption.FileName
+                CheminALL = DialogueOuvrir.FileName
                 Chemin = Path.GetDirectoryName(CheminALL)
                 NomFichier = Path.GetFileName(CheminALL)
                 ' The output folder is the source folder. No backup or move happens in this mode.
                 PathS = Chemin
-                Dim ctb_EntreeVersFich As New IO.FileInfo(CheminALL)
+                Dim FichierEntree As New IO.FileInfo(CheminALL)
 
-                If ctb_EntreeVersFich.Length = 0 Then
+                If FichierEntree.Length = 0 Then
 
                     MsgBox("Le fichier que vous cherchez à ouvrir est vide, l'opération est annulée")
                     OuvertureCancel = True

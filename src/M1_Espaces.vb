@@ -153,7 +153,7 @@ Module M1_Espaces
         Dim Rx As System.Text.RegularExpressions.Regex 'Variable pour l'expression rationelle à définir
         Dim Mt As System.Text.RegularExpressions.Match 'Variable qui va contenir le résultat de la recherche
         Dim Mts As System.Text.RegularExpressions.Match 'Variable qui va contenir le résultat de la recherche
-        Dim TXT, Texte, RempRempTrouvé As String
+        Dim TXT, Texte, RempTrouvé As String
         Dim Trouvé, GROS As Boolean
 
         Frm1.NB.Enabled = True
@@ -372,16 +372,16 @@ Module M1_Espaces
                     MonDrapeau = False
                     Exit Sub
                 End If
-                RempRempTrouvé = Nothing
+                RempTrouvé = Nothing
                 ' If more than one flag is set, the last test wins: NB3 over NB2 over NB1.
-                If ACT_NB1 = True Then RempRempTrouvé = Frm1.Lab_NB1.Text
-                If ACT_NB2 = True Then RempRempTrouvé = Frm1.Lab_NB2.Text
-                If ACT_NB3 = True Then RempRempTrouvé = Frm1.Lab_NB3.Text
+                If ACT_NB1 = True Then RempTrouvé = Frm1.Lab_NB1.Text
+                If ACT_NB2 = True Then RempTrouvé = Frm1.Lab_NB2.Text
+                If ACT_NB3 = True Then RempTrouvé = Frm1.Lab_NB3.Text
                 ' Microsoft.VisualBasic.Replace with a Start returns only the text from Start
                 ' onward, counted from 1, so the part before the match is put back with Substring.
                 ' With Mt.Index = 10, characters 0 to 9 are kept and Replace begins at position
                 ' 11, the first character of the match. Count 1 limits it to that occurrence.
-                Frm1.RTB.Text = Frm1.RTB.Text.Substring(0, Mt.Index) & Replace(Frm1.RTB.Text, Mt.ToString, RempRempTrouvé, Mt.Index + 1, 1)
+                Frm1.RTB.Text = Frm1.RTB.Text.Substring(0, Mt.Index) & Replace(Frm1.RTB.Text, Mt.ToString, RempTrouvé, Mt.Index + 1, 1)
             End If
             Mt = Mt.NextMatch
         End While
@@ -499,13 +499,13 @@ Module M1_Espaces
                     MonDrapeau = False
                     Exit Sub
                 End If
-                RempRempTrouvé = Nothing
-                If ACT_NB1 = True Then RempRempTrouvé = Frm1.Lab_NB1.Text
-                If ACT_NB2 = True Then RempRempTrouvé = Frm1.Lab_NB2.Text
-                If ACT_NB3 = True Then RempRempTrouvé = Frm1.Lab_NB3.Text
+                RempTrouvé = Nothing
+                If ACT_NB1 = True Then RempTrouvé = Frm1.Lab_NB1.Text
+                If ACT_NB2 = True Then RempTrouvé = Frm1.Lab_NB2.Text
+                If ACT_NB3 = True Then RempTrouvé = Frm1.Lab_NB3.Text
                 ' Same position as the Find above, plus one because Replace counts from 1.
                 Frm1.RTB.Text = Frm1.RTB.Text.Substring(0, Mt.Index + MTL - 3) & _
-                    Replace(Frm1.RTB.Text, Microsoft.VisualBasic.Right(Mt.ToString, 3), RempRempTrouvé, Mt.Index + MTL - 2, 1)
+                    Replace(Frm1.RTB.Text, Microsoft.VisualBasic.Right(Mt.ToString, 3), RempTrouvé, Mt.Index + MTL - 2, 1)
                 ' Id Suivant
             End If
             Mt = Mt.NextMatch
@@ -928,30 +928,30 @@ Module M1_Espaces
                         MonDrapeau = False
                         Exit Sub
                     End If
-                    RempRempTrouvé = Nothing
-                    If ACT_NB1 = True Then RempRempTrouvé = Frm1.Lab_NB1.Text
-                    If ACT_NB2 = True Then RempRempTrouvé = Frm1.Lab_NB2.Text
-                    If ACT_NB3 = True Then RempRempTrouvé = Frm1.Lab_NB3.Text
+                    RempTrouvé = Nothing
+                    If ACT_NB1 = True Then RempTrouvé = Frm1.Lab_NB1.Text
+                    If ACT_NB2 = True Then RempTrouvé = Frm1.Lab_NB2.Text
+                    If ACT_NB3 = True Then RempTrouvé = Frm1.Lab_NB3.Text
                     ' For 2 digits the whole match is replaced, so the chosen text is wrapped
                     ' again in the whitespace before it (group 1) and the character after it
                     ' (group 3).
-                    If IDc = 2 Then RempRempTrouvé = Int.ToString & RempRempTrouvé & Ext.ToString
+                    If IDc = 2 Then RempTrouvé = Int.ToString & RempTrouvé & Ext.ToString
                     Select Case IDc
                         Case 3
                             Frm1.RTB.Text = Frm1.RTB.Text.Substring(0, Mt.Index + 4) & _
-                            Replace(Frm1.RTB.Text, Dec.ToString, RempRempTrouvé, Mt.Index + 5, 1)
+                            Replace(Frm1.RTB.Text, Dec.ToString, RempTrouvé, Mt.Index + 5, 1)
                         Case 4
                             If FormatDate = False Then
                                 Frm1.RTB.Text = Frm1.RTB.Text.Substring(0, Mt.Index + 2) & _
-                                    Replace(Frm1.RTB.Text, Microsoft.VisualBasic.Right(Mt.ToString, 4), RempRempTrouvé, Mt.Index + 3, 1)
+                                    Replace(Frm1.RTB.Text, Microsoft.VisualBasic.Right(Mt.ToString, 4), RempTrouvé, Mt.Index + 3, 1)
                             Else
                                 Frm1.RTB.Text = Frm1.RTB.Text.Substring(0, Mt.Index) & _
-                                    Replace(Frm1.RTB.Text, Microsoft.VisualBasic.Left(Mt.ToString, 4), RempRempTrouvé, Mt.Index + 1, 1)
+                                    Replace(Frm1.RTB.Text, Microsoft.VisualBasic.Left(Mt.ToString, 4), RempTrouvé, Mt.Index + 1, 1)
                             End If
 
                         Case Else
                             Frm1.RTB.Text = Frm1.RTB.Text.Substring(0, Mt.Index) & _
-                                        Replace(Frm1.RTB.Text, Mt.ToString, RempRempTrouvé, Mt.Index + 1, 1)
+                                        Replace(Frm1.RTB.Text, Mt.ToString, RempTrouvé, Mt.Index + 1, 1)
                     End Select
                     ' Id Suivant
                 End If
