@@ -5,7 +5,6 @@ Imports NetSpell.SpellChecker
 Imports Microsoft.Office.Interop
 Imports VB = Microsoft.VisualBasic
 Imports System.Text.RegularExpressions
-Imports DALRIRA.M1_MotsEnsembles
 Imports DALRIRA.M2_IguaneLapin
 Imports DALRIRA.M3_Guillemets
 
@@ -254,9 +253,6 @@ Friend Module M3_Guillemets
                 SortTrop = False
 
                 If Not SortTrop Then
-                    Dim Avant As Group = ProchainGuillemet.Groups(1)
-                    Dim Apres As Group = ProchainGuillemet.Groups(2)
-
                     ChoixGuillets = Nothing
                     Frm1.RTB.Find(ProchainGuillemet.ToString, ProchainGuillemet.Index, RichTextBoxFinds.None)
                     Do

@@ -211,13 +211,11 @@ Partial Public Class F1_Start
         MesImages(Me.Remplacer, "Remplacer3.gif")
         MesImages(Me.RemplacerTt, "RemplacerTout4.gif")
 
-        Dim longueur As Integer
         Dim TrouverOptions As RichTextBoxFinds
         Dim i1 As Integer
         Dim position As Integer
         If ACT_Regexp = False Then
             position = Me.RTB.SelectionStart
-            longueur = Me.RTB.SelectionLength
             TrouverOptions = RichTextBoxFinds.None
             If ACT_Casse Then TrouverOptions += RichTextBoxFinds.MatchCase
             If ACT_Mot Then TrouverOptions += RichTextBoxFinds.WholeWord
@@ -289,7 +287,6 @@ Partial Public Class F1_Start
                                 ' 100-character text leaves 98, so the length is 3 - (100 - 98) =
                                 ' 1, which covers exactly the inserted text.
                                 Frm1.RTB.Select(TrouverRegex.Index, CInt(TrouverRegex.ToString.Length - (TailleAvantModif - TailleApresModif)))
-                                Dim RegexRecherche2 As New Regex(Me.Find.Text, Opt)
                                 ' Matching is redone on the modified text so the next selection
                                 ' uses positions after the replacement.
                                 Dim TrouverRegex2 As Match = RegexRecherche.Match(Frm1.RTB.Text)
@@ -338,7 +335,6 @@ Partial Public Class F1_Start
                                 Frm1.RTB.Text = RegexRecherche.Replace(Frm1.RTB.Text, RegexReplace, 1, Me.RTB.SelectionStart + TrouverRegex.Length)
                                 Dim TailleApresModif As Long = Me.RTB.TextLength
                                 Frm1.RTB.Select(TrouverRegex.Index, CInt(TrouverRegex.ToString.Length - (TailleAvantModif - TailleApresModif)))
-                                Dim RegexRecherche2 As New Regex(Me.Find.Text, Opt)
                                 Dim TrouverRegex2 As Match = RegexRecherche.Match(Frm1.RTB.Text)
 
                                 While TrouverRegex2.Success
@@ -394,12 +390,8 @@ Partial Public Class F1_Start
         MesImages(Me.Rechercher, "Rechercher4.gif")
         MesImages(Me.Remplacer, "Remplacer4.gif")
         MesImages(Me.RemplacerTt, "RemplacerTout3.gif")
-        Dim position As Integer
-        Dim longueur As Integer
         Dim nbRemplacements As Integer
         If ACT_Regexp = False Then
-            position = Me.RTB.SelectionStart
-            longueur = Me.RTB.SelectionLength
             Dim TrouverOptions As RichTextBoxFinds = RichTextBoxFinds.None
             nbRemplacements = 0
             Dim i1 As Integer

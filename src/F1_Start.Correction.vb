@@ -1,6 +1,5 @@
 Imports NetSpell.SpellChecker
 Imports NetSpell.SpellChecker.Dictionary
-Imports NetSpell.SpellChecker.ComponentModel
 
 Partial Public Class F1_Start
     Inherits System.Windows.Forms.Form
@@ -690,8 +689,6 @@ Partial Public Class F1_Start
             Else
                 Infos2.Text = Infos2.Text & vbCr & vbLf & vbCr & vbLf & "Nettoyage effectué !"
             End If
-            Etapes = ""
-            Statuts = ""
 
             OPTIONS.Enabled = True
             QUITTER.Enabled = True

@@ -283,11 +283,10 @@ Partial Public Class F1_Start
 
     ''' <summary>
     ''' Starts the Windows character map as a separate process and returns at once. Nothing here
-    ''' waits for it or reads anything back. MonP is declared As Object, so the call is late-bound.
+    ''' waits for it or reads anything back.
     ''' </summary>
     Private Sub TabCar_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabCar.Click
-        Dim MonP As Object = New Process
-        MonP.start("charmap.exe")
+        Process.Start("charmap.exe")
     End Sub
 
     Private Sub TabCar_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TabCar.MouseDown

@@ -598,13 +598,10 @@ Partial Public Class F1_Start
     End Sub
 
     Private Sub Mail_Click(ByVal pSender As System.Object, ByVal pEventArgs As System.EventArgs) Handles Mail.Click
-        ' The variable is typed Object, so the Start call is late-bound. It opens the mailto link
-        ' with the system's mail handler.
-        Dim objProcess As Object = New System.Diagnostics.Process
+        ' Opens the mailto link with the system's mail handler.
         Dim Mailto As String = ("mailto:contact@mail.example" + "?subject=" + "[DALRIRA " + NumVersion + "]")
         Try
-            objProcess.Start(Mailto)
-            objProcess.Close()
+            Process.Start(Mailto)
         Catch ex As Exception
             MsgBox("Une erreur est survenue au moment de l'envoie du mail")
         End Try

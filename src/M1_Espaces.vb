@@ -149,10 +149,9 @@ Module M1_Espaces
 
         If AnnulerCorr Then Exit Sub
 
-        Dim Rech As String, Remp As String 'Chaine(s) à rechercher ou à remplacée
+        Dim Rech As String 'Chaine à rechercher
         Dim Rx As System.Text.RegularExpressions.Regex 'Variable pour l'expression rationelle à définir
         Dim Mt As System.Text.RegularExpressions.Match 'Variable qui va contenir le résultat de la recherche
-        Dim Mts As System.Text.RegularExpressions.Match 'Variable qui va contenir le résultat de la recherche
         Dim TXT, Texte, RempTrouvé As String
         Dim Trouvé, GROS As Boolean
 
