@@ -33,7 +33,7 @@ Partial Public Class F1_Start
         ' Read-only for the same reason: typing during DoEvents would mix with the edits the steps
         ' make to RTB.Text.
         RTB.ReadOnly = True
-        TabControl.TabPages(1).Enabled = False
+        RechercherRemplacer.Enabled = False
         ' In this method the images ending in 4 go with locked controls, 1 with unlocked ones and
         ' 3 with the selected target. The search options come back unchecked, flags included.
         ACT_Casse = False
@@ -99,7 +99,7 @@ Partial Public Class F1_Start
             ' With no text loaded, the editor and the search tab stay locked.
             If RTB.Text <> "" Then
                 RTB.ReadOnly = False
-                TabControl.TabPages(1).Enabled = True
+                RechercherRemplacer.Enabled = True
                 MesImages(Casse, "Coche1.gif")
                 MesImages(Mot, "Coche1.gif")
                 MesImages(Haut, "Coche1.gif")
@@ -411,7 +411,7 @@ Partial Public Class F1_Start
                                     ' The editor is unlocked during the check so words can be
                                     ' corrected by hand, and locked again once it ends.
                                     RTB.ReadOnly = False
-                                    TabControl.TabPages(1).Enabled = True
+                                    RechercherRemplacer.Enabled = True
                                     MesImages(Casse, "Coche1.gif")
                                     MesImages(Mot, "Coche1.gif")
                                     MesImages(Haut, "Coche1.gif")
@@ -438,7 +438,7 @@ Partial Public Class F1_Start
                                     Application.DoEvents()
                                 Loop
                                 RTB.ReadOnly = True
-                                TabControl.TabPages(1).Enabled = False
+                                RechercherRemplacer.Enabled = False
                                 MesImages(Casse, "Coche4.gif")
                                 MesImages(Mot, "Coche4.gif")
                                 MesImages(Haut, "Coche4.gif")
@@ -542,7 +542,7 @@ Partial Public Class F1_Start
                                     SpellChecker.SpellCheck()
                                     If SpellChecker.Text = "" Then EndSpellChecker = True
                                     RTB.ReadOnly = False
-                                    TabControl.TabPages(1).Enabled = True
+                                    RechercherRemplacer.Enabled = True
                                     MesImages(Casse, "Coche1.gif")
                                     MesImages(Mot, "Coche1.gif")
                                     MesImages(Haut, "Coche1.gif")
@@ -562,7 +562,7 @@ Partial Public Class F1_Start
                                     Application.DoEvents()
                                 Loop
                                 RTB.ReadOnly = True
-                                TabControl.TabPages(1).Enabled = False
+                                RechercherRemplacer.Enabled = False
                                 MesImages(Casse, "Coche4.gif")
                                 MesImages(Mot, "Coche4.gif")
                                 MesImages(Haut, "Coche4.gif")
@@ -699,7 +699,7 @@ Partial Public Class F1_Start
             Ouvrir.Enabled = True
             Mail.Enabled = True
             RTB.ReadOnly = False
-            TabControl.TabPages(1).Enabled = True
+            RechercherRemplacer.Enabled = True
             MesImages(Casse, "Coche1.gif")
             MesImages(Mot, "Coche1.gif")
             MesImages(Haut, "Coche1.gif")

@@ -664,7 +664,7 @@ Partial Public Class F1_Start
             OuvrirSansTrait = False
             RTB.ReadOnly = False
             ' Enables the second tab page, which stays unusable until a file is open.
-            TabControl.TabPages(1).Enabled = True
+            RechercherRemplacer.Enabled = True
             ' The search options start unchecked, their flags with their images.
             ACT_Casse = False
             ACT_Mot = False

@@ -406,7 +406,7 @@ Partial Public Class F1_Start
         MesImages(SauverNetSpell, "ModifManuelle4.gif")
         MesImages(TabCar, "TableCaract4.gif")
         ' The second tab starts disabled.
-        TabControl.TabPages(1).Enabled = False
+        RechercherRemplacer.Enabled = False
         MesImages(Rechercher, "Rechercher4.gif")
         MesImages(Remplacer, "Remplacer4.gif")
         MesImages(RemplacerTt, "RemplacerTout4.gif")

@@ -267,7 +267,7 @@ Module M0 ' Classe principale
         Frm1.RTB.LoadFile(PathS & "\" & NomFichier, RichTextBoxStreamType.PlainText)
         Frm1.Refresh()
         ' With ENTREE.TJ = "OUI", the next dialog opens in the folder of this file.
-        If CStr(BdR.LireParametreDansRegistre("ENTREE.TJ")) = "OUI" Then
+        If BdR.LireParametreDansRegistre("ENTREE.TJ") = "OUI" Then
             BdR.EcrireParametreDansRegistre("TB.ENTREE", Chemin)
         End If
 
