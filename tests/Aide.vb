@@ -66,7 +66,7 @@ Friend Module Aide
     End Sub
 
     ''' <summary>
-    ''' Writes Texte (lines joined by line feeds) into a new folder and names it for the open
+    ''' Writes the lines, joined by line feeds, into a new folder and names the file for the open
     ''' dialog.
     ''' </summary>
     Friend Function Srt(ByVal ParamArray Lignes As String()) As String
