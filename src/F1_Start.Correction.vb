@@ -36,12 +36,7 @@ Partial Public Class F1_Start
         RechercherRemplacer.Enabled = False
         ' In this method the images ending in 4 go with locked controls, 1 with unlocked ones and
         ' 3 with the selected target. The search options come back unchecked, flags included.
-        ACT_Casse = False
-        ACT_Mot = False
-        ACT_Haut = False
-        ACT_Regexp = False
-        Mot.Enabled = True
-        Label6.Enabled = True
+        DecocherOptionsRecherche()
         MesImages(Casse, "Coche4.gif")
         MesImages(Mot, "Coche4.gif")
         MesImages(Haut, "Coche4.gif")

@@ -647,6 +647,19 @@ Partial Public Class F1_Start
         End If
     End Sub
 
+    ''' <summary>
+    ''' Unchecks the search options, flags included; Mot and its caption are enabled again, as
+    ''' when regex mode is turned off. The caller sets the images.
+    ''' </summary>
+    Private Sub DecocherOptionsRecherche()
+        ACT_Casse = False
+        ACT_Mot = False
+        ACT_Haut = False
+        ACT_Regexp = False
+        Mot.Enabled = True
+        Label6.Enabled = True
+    End Sub
+
 #End Region
 
 #Region "Routine Ouvrir et Sauver"
@@ -666,12 +679,7 @@ Partial Public Class F1_Start
             ' Enables the second tab page, which stays unusable until a file is open.
             RechercherRemplacer.Enabled = True
             ' The search options start unchecked, their flags with their images.
-            ACT_Casse = False
-            ACT_Mot = False
-            ACT_Haut = False
-            ACT_Regexp = False
-            Mot.Enabled = True
-            Label6.Enabled = True
+            DecocherOptionsRecherche()
             MesImages(Casse, "Coche1.gif")
             MesImages(Mot, "Coche1.gif")
             MesImages(Haut, "Coche1.gif")
