@@ -31,6 +31,7 @@ Partial Public Class F1_Start
                 texte = Regex.Replace(texte, "([\.!?])" & vbLf & vbLf & "(\d|\d\d|\d\d\d|\d\d\d\d)" & vbLf & "(\d\d:\d\d:\d\d,\d\d\d --> \d\d:\d\d:\d\d,\d\d\d)" & vbLf & lettres.Substring(i, 1), "$1" & vbLf & vbLf & "$2" & vbLf & "$3" & vbLf & StrConv(lettres.Substring(i, 1), VbStrConv.Uppercase))
             Next
             Frm1.RTB.Text = texte
+            e.SuppressKeyPress = True
         End If
         If Me.SAUVER.Enabled = True AndAlso e.Modifiers = Keys.Control AndAlso e.KeyCode = Keys.S Then
             Me.RTB.SaveFile(PathS & "\" & NomFichier, RichTextBoxStreamType.PlainText)

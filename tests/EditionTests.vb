@@ -33,7 +33,9 @@ Public Class EditionTests
         M0.Frm1.RTB.Text = "fin. alors! oui? non"
         Assert.StartsWith("** ", M0.Frm1.Infos.Text)
         Assert.True(M0.Frm1.SAUVER.Enabled)
-        Appeler(M0.Frm1, "F1_Start_KeyDown", New KeyEventArgs(Keys.Control Or Keys.M))
+        Dim CtrlM As New KeyEventArgs(Keys.Control Or Keys.M)
+        Appeler(M0.Frm1, "F1_Start_KeyDown", CtrlM)
+        Assert.True(CtrlM.SuppressKeyPress)
         Assert.Equal("fin. Alors! Oui? Non", M0.Frm1.RTB.Text)
         Appeler(M0.Frm1, "SAUVER_Click")
         Assert.Equal("fin. Alors! Oui? Non", IO.File.ReadAllText(Chemin))
